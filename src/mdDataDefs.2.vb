@@ -1,0 +1,85 @@
+Imports LockheedMartin.Prepar3D.SimConnect
+
+Partial Module mdDataDefs
+
+#Region "Functions"
+
+#End Region
+
+#Region "Subroutines"
+
+    ''' <summary>
+    ''' Starts every periodic data request for the user aircraft. The SimConnect connection must be
+    ''' open and each DEFINE_ structure already registered, or its request cannot be served. Every
+    ''' call passes object ID 0, which is the user aircraft. It also passes the DEFAULT flag, so
+    ''' data is sent each period even when nothing changed. Origin, interval and limit are all 0, so
+    ''' sending starts at once, happens every period and never stops on its own.
+    ''' </summary>
+    Public Sub startUpdates()
+        'Send request to receive P3D data
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_AIRCRAFT_DATA, P3Data.DEFINE_AIRCRAFT_DATA, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        ' Results arrive tagged with their request ID, so each REQUEST value must stay paired with
+        ' the DEFINE of the same group for its data to be identified correctly.
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_CONTROL_SURFACES, P3Data.DEFINE_CONTROL_SURFACES, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        ' Fuel is sent once per simulated second rather than every frame, so a fuel display can
+        ' lag by up to a second.
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_FUEL, P3Data.DEFINE_FUEL_TANKS, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        ' All four engine slots are requested in piston, racing and turbine forms, whatever the
+        ' loaded aircraft has. Each extra slot would need its own define and request pair.
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE1_RECIP, P3Data.DEFINE_ENGINE1_RECIP, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE2_RECIP, P3Data.DEFINE_ENGINE2_RECIP, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE3_RECIP, P3Data.DEFINE_ENGINE3_RECIP, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE4_RECIP, P3Data.DEFINE_ENGINE4_RECIP, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE1_RECIP_RACING, P3Data.DEFINE_ENGINE1_RECIP_RACING, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE2_RECIP_RACING, P3Data.DEFINE_ENGINE2_RECIP_RACING, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE3_RECIP_RACING, P3Data.DEFINE_ENGINE3_RECIP_RACING, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE4_RECIP_RACING, P3Data.DEFINE_ENGINE4_RECIP_RACING, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE1_TURB, P3Data.DEFINE_ENGINE1_TURB, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE2_TURB, P3Data.DEFINE_ENGINE2_TURB, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE3_TURB, P3Data.DEFINE_ENGINE3_TURB, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ENGINE4_TURB, P3Data.DEFINE_ENGINE4_TURB, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        ' Propeller requests use the same four-slot numbering as the engine requests.
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_PROP1, P3Data.DEFINE_PROP1, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_PROP2, P3Data.DEFINE_PROP2, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_PROP3, P3Data.DEFINE_PROP3, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_PROP4, P3Data.DEFINE_PROP4, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_AVIONICS_CHANNEL1, P3Data.DEFINE_AVIONICS_CHANNEL1, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_AVIONICS_CHANNEL2, P3Data.DEFINE_AVIONICS_CHANNEL2, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        ' Electrical and generator data refresh once per second, not every frame.
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_ELECTRICAL, P3Data.DEFINE_ELECTRICAL, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_GEN2, P3Data.DEFINE_GEN2, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_GEN3, P3Data.DEFINE_GEN3, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_GEN4, P3Data.DEFINE_GEN4, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_UNDERCARRIAGE, P3Data.DEFINE_UNDERCARRIAGE, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_AIRCRAFT_ENVIRONMENT, P3Data.DEFINE_AIRCRAFT_ENVIRONMENT, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_AUTOPILOT, P3Data.DEFINE_AUTOPILOT, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_GPS, P3Data.DEFINE_GPS, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_TIME, P3Data.DEFINE_TIME, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_HELI, P3Data.DEFINE_HELI, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        ' Lights change only when switched, so the per-second period keeps traffic low at the cost
+        ' of up to a second's delay.
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_LIGHTS, P3Data.DEFINE_LIGHTS, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_CABIN, P3Data.DEFINE_CABIN, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_AIRCRAFT_MISC, P3Data.DEFINE_AIRCRAFT_MISC, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_APU, P3Data.DEFINE_APU, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_SIM_STATE, P3Data.DEFINE_SIM_STATE, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_NAV_LATLONALT_CH1, P3Data.DEFINE_NAV_LATLONALT_CH1, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_NAV_LATLONALT_CH2, P3Data.DEFINE_NAV_LATLONALT_CH2, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_CARRIER, P3Data.DEFINE_CARRIER, 0, SIMCONNECT_PERIOD.VISUAL_FRAME, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        ' From here on every group uses the per-second period: payload weight and stations,
+        ' selector masks 1 to 4, glider and doors.
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_PAYLOAD_WEIGHT, P3Data.DEFINE_PAYLOAD_WEIGHT, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_PAYLOAD_STATION, P3Data.DEFINE_PAYLOAD_STATION, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_SELECTOR1_MASK, P3Data.DEFINE_SELECTOR1_MASK, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_SELECTOR2_MASK, P3Data.DEFINE_SELECTOR2_MASK, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_SELECTOR3_MASK, P3Data.DEFINE_SELECTOR3_MASK, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_SELECTOR4_MASK, P3Data.DEFINE_SELECTOR4_MASK, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_GLIDER, P3Data.DEFINE_GLIDER, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+        p3d_simconnect.RequestDataOnSimObject(P3Data.REQUEST_DOORS, P3Data.DEFINE_DOORS, 0, SIMCONNECT_PERIOD.SECOND, SIMCONNECT_DATA_REQUEST_FLAG.DEFAULT, 0, 0, 0)
+
+    End Sub
+
+#End Region
+
+
+End Module
