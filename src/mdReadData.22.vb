@@ -1,6 +1,6 @@
 Option Explicit On
 
-Module mdReadData
+Partial Module mdReadData
 
     Public Sub readGen4(electrics As mdStruct.Gen4_Data)
         Dim i As Integer = 0

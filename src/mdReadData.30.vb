@@ -7,7 +7,7 @@ Imports LockheedMartin.Prepar3D.SimConnect
 ''' Copies the navaid positions reported for each radio into the shared nav1LLA and nav2LLA state
 ''' used for display.
 ''' </summary>
-Module mdReadData
+Partial Module mdReadData
 
     ''' <summary>
     ''' Every field of nav1LLA is overwritten on each call, so no value from an earlier reading

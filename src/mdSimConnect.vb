@@ -227,7 +227,7 @@ Module mdSimconnect
 
         Select Case data.uEventID
 
-            Case EVENTID.CUSTOM_NEXT_AIRCRAFT
+            Case P3Data.CLIENT_1SEC
                 ' Each of these requests is answered later, through OnRecvSystemState and the
                 ' facility list handlers, not inside this call.
                 p3d_simconnect.RequestSystemState(P3Data.REQUEST_AIRCRAFT_LOADED, "AircraftLoaded")
@@ -244,19 +244,19 @@ Module mdSimconnect
 
             ' The event value is always stored. The scenario page is refreshed only while pageLoad
             ' is 22.
-            Case EVENTID.SET_PAUSEING
+            Case P3Data.CLIENT_PAUSE
                 scenariodata.simpaused = data.dwData
                 If pageLoad = 22 Then
                     readScenarioState()
                 End If
 
-            Case EVENTID.SET_SOUND
+            Case P3Data.CLIENT_SOUND
                 scenariodata.sound = data.dwData
                 If pageLoad = 22 Then
                     readScenarioState()
                 End If
 
-            Case EVENTID.SIM_START
+            Case P3Data.CLIENT_SIMSTART
                 eventFlag = 1
                 scenariodata.simstart = data.dwData
                 ' A start event sets simstop to 1, and a stop event below sets simstart to 1. Both
@@ -266,7 +266,7 @@ Module mdSimconnect
                     readScenarioState()
                 End If
 
-            Case EVENTID.SIM_STOP
+            Case P3Data.CLIENT_SIMSTOP
                 eventFlag = 1
                 scenariodata.simstop = data.dwData
                 scenariodata.simstart = 1
@@ -274,12 +274,12 @@ Module mdSimconnect
                     readScenarioState()
                 End If
 
-            Case EVENTID.VIEW_CHANGED
+            Case P3Data.CLIENT_SCENARIO
                 scenariodata.scenario = data.dwData
                 If pageLoad = 22 Then readScenarioState()
 
             ' These events are matched on purpose but do nothing.
-            Case EVENTID.CUSTOM_NEXT_SCENARIO, EVENTID.CUSTOM_PREV_SCENARIO, EVENTID.CUSTOM_RESTART_SIM
+            Case P3Data.CLIENT_4SEC, P3Data.CLIENT_6HZ, P3Data.CLIENT_FRAME
 
         End Select
     End Sub
@@ -289,7 +289,7 @@ Module mdSimconnect
         Dim i As Integer = 0
         Dim requestNo As UInteger = data.dwRequestID
 
-        If requestNo = P3Data.DATA_REQUEST_NEARBY_SEARCH Then
+        If requestNo = P3Data.REQUEST_TRAFFICDATA Then
             ' Nearby objects arrive one per packet and are collected until stop_read is 1.
             traffic = CType(data.dwData(0), TrafficData)
             ' Objects whose title is empty or a single character are skipped and add nothing to
@@ -365,7 +365,7 @@ Module mdSimconnect
 
         Select Case requestNo
 
-            Case P3Data.DATA_REQUEST_AIRCRAFT_DATA
+            Case P3Data.REQUEST_AIRCRAFT_DATA
                 Dim acdata As Aircraft_Data = CType(data.dwData(0), Aircraft_Data)
                 ' The engine count and type are updated on every aircraft packet, whatever page is
                 ' shown.
@@ -394,14 +394,14 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_GLIDER_DATA
+            Case P3Data.REQUEST_GLIDER
                 Select Case frmMain.cboPage.Text
                     Case "Glider (Sailplane)"
                         Dim glidedata As Glider_Data = CType(data.dwData(0), Glider_Data)
                         readGlider(glidedata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_SELECTOR1MASK
+            Case P3Data.REQUEST_SELECTOR1_MASK
                 Select Case frmMain.cboPage.Text
                     Case "Fuel and Oil Systems"
                         Dim sel1data As Selector1_Mask = CType(data.dwData(0), Selector1_Mask)
@@ -410,7 +410,7 @@ Module mdSimconnect
                             selector1Mask = convertTankMask(sel1data.bitfield)
                         End If
                 End Select
-            Case P3Data.DATA_REQUEST_SELECTOR2MASK
+            Case P3Data.REQUEST_SELECTOR2_MASK
                 Select Case frmMain.cboPage.Text
                     Case "Fuel and Oil Systems"
                         Dim sel2data As Selector2_Mask = CType(data.dwData(0), Selector2_Mask)
@@ -418,7 +418,7 @@ Module mdSimconnect
                             selector2Mask = convertTankMask(sel2data.bitfield)
                         End If
                 End Select
-            Case P3Data.DATA_REQUEST_SELECTOR3MASK
+            Case P3Data.REQUEST_SELECTOR3_MASK
                 Select Case frmMain.cboPage.Text
                     Case "Fuel and Oil Systems"
                         Dim sel3data As Selector3_Mask = CType(data.dwData(0), Selector3_Mask)
@@ -426,7 +426,7 @@ Module mdSimconnect
                             selector3Mask = convertTankMask(sel3data.bitfield)
                         End If
                 End Select
-            Case P3Data.DATA_REQUEST_SELECTOR4MASK
+            Case P3Data.REQUEST_SELECTOR4_MASK
                 Select Case frmMain.cboPage.Text
                     Case "Fuel and Oil Systems"
                         Dim sel4data As Selector4_Mask = CType(data.dwData(0), Selector4_Mask)
@@ -436,7 +436,7 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_FUEL_DATA
+            Case P3Data.REQUEST_FUEL
                 Select Case frmMain.cboPage.Text
                     Case "Fuel and Oil Systems"
                         Dim fueldata As Fuel_Data = CType(data.dwData(0), Fuel_Data)
@@ -444,14 +444,14 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_ENGINE1_TURBINE_DATA
+            Case P3Data.REQUEST_ENGINE1_TURB
                 Select Case frmMain.cboPage.Text
                     Case "Turbine Engines"
                         Dim engine1turb As Engine1_Turbine_Data = CType(data.dwData(0), Engine1_Turbine_Data)
                         readTurbine1(engine1turb)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE2_TURBINE_DATA
+            Case P3Data.REQUEST_ENGINE2_TURB
                 Select Case frmMain.cboPage.Text
                     Case "Turbine Engines"
                         Dim engine2turb As Engine2_Turbine_Data = CType(data.dwData(0), Engine2_Turbine_Data)
@@ -459,68 +459,68 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_ENGINE3_TURBINE_DATA
+            Case P3Data.REQUEST_ENGINE3_TURB
                 Select Case frmMain.cboPage.Text
                     Case "Turbine Engines"
                         Dim engine3turb As Engine3_Turbine_Data = CType(data.dwData(0), Engine3_Turbine_Data)
                         readTurbine3(engine3turb)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE4_TURBINE_DATA
+            Case P3Data.REQUEST_ENGINE4_TURB
                 Select Case frmMain.cboPage.Text
                     Case "Turbine Engines"
                         Dim engine4turb As Engine4_Turbine_Data = CType(data.dwData(0), Engine4_Turbine_Data)
                         readTurbine4(engine4turb)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE1_RECIP_DATA
+            Case P3Data.REQUEST_ENGINE1_RECIP
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines"
                         Dim engine1recip As Engine1_Recip_Data = CType(data.dwData(0), Engine1_Recip_Data)
                         readRecipEngine1(engine1recip)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE2_RECIP_DATA
+            Case P3Data.REQUEST_ENGINE2_RECIP
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines"
                         Dim engine2recip As Engine2_Recip_Data = CType(data.dwData(0), Engine2_Recip_Data)
                         readRecipEngine2(engine2recip)
                 End Select
-            Case P3Data.DATA_REQUEST_ENGINE3_RECIP_DATA
+            Case P3Data.REQUEST_ENGINE3_RECIP
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines"
                         Dim engine3recip As Engine3_Recip_Data = CType(data.dwData(0), Engine3_Recip_Data)
                         readRecipEngine3(engine3recip)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE4_RECIP_DATA
+            Case P3Data.REQUEST_ENGINE4_RECIP
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines"
                         Dim engine4recip As Engine4_Recip_Data = CType(data.dwData(0), Engine4_Recip_Data)
                         readRecipEngine4(engine4recip)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE1_RECIP_DATA_RACING
+            Case P3Data.REQUEST_ENGINE1_RECIP_RACING
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines (Racing)"
                         Dim engine1recip As Engine1_Recip_Racing_Data = CType(data.dwData(0), Engine1_Recip_Racing_Data)
                         readRecipEngine1Racing(engine1recip)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE2_RECIP_DATA_RACING
+            Case P3Data.REQUEST_ENGINE2_RECIP_RACING
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines (Racing)"
                         Dim engine2recip As Engine2_Recip_Racing_Data = CType(data.dwData(0), Engine2_Recip_Racing_Data)
                         readRecipEngine2Racing(engine2recip)
                 End Select
-            Case P3Data.DATA_REQUEST_ENGINE3_RECIP_DATA_RACING
+            Case P3Data.REQUEST_ENGINE3_RECIP_RACING
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines (Racing)"
                         Dim engine3recip As Engine3_Recip_Racing_Data = CType(data.dwData(0), Engine3_Recip_Racing_Data)
                         readRecipEngine3Racing(engine3recip)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ENGINE4_RECIP_DATA_RACING
+            Case P3Data.REQUEST_ENGINE4_RECIP_RACING
                 Select Case frmMain.cboPage.Text
                     Case "Reciprocating Engines (Racing)"
                         Dim engine4recip As Engine4_Recip_Racing_Data = CType(data.dwData(0), Engine4_Recip_Racing_Data)
@@ -528,28 +528,28 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_PROP1_DATA
+            Case P3Data.REQUEST_PROP1
                 Select Case frmMain.cboPage.Text
                     Case "Propellers"
                         Dim propData1 As Prop1_Data = CType(data.dwData(0), Prop1_Data)
                         readProp1(propData1)
                 End Select
 
-            Case P3Data.DATA_REQUEST_PROP2_DATA
+            Case P3Data.REQUEST_PROP2
                 Select Case frmMain.cboPage.Text
                     Case "Propellers"
                         Dim propData2 As Prop2_Data = CType(data.dwData(0), Prop2_Data)
                         readProp2(propData2)
                 End Select
 
-            Case P3Data.DATA_REQUEST_PROP3_DATA
+            Case P3Data.REQUEST_PROP3
                 Select Case frmMain.cboPage.Text
                     Case "Propellers"
                         Dim propData3 As Prop3_Data = CType(data.dwData(0), Prop3_Data)
                         readProp3(propData3)
                 End Select
 
-            Case P3Data.DATA_REQUEST_PROP4_DATA
+            Case P3Data.REQUEST_PROP4
                 Select Case frmMain.cboPage.Text
                     Case "Propellers"
                         Dim propData4 As Prop4_Data = CType(data.dwData(0), Prop4_Data)
@@ -557,42 +557,42 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_LIGHTS_DATA
+            Case P3Data.REQUEST_LIGHTS
                 Select Case frmMain.cboPage.Text
                     Case "Lights"
                         Dim lightsdata As Lights_Data = CType(data.dwData(0), Lights_Data)
                         readLights(lightsdata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_CONTROL_SURFACES_DATA
+            Case P3Data.REQUEST_CONTROL_SURFACES
                 Dim ctrlsurfdata As Control_Surfaces_Data = CType(data.dwData(0), Control_Surfaces_Data)
                 Select Case frmMain.cboPage.Text
                     Case "Control Surfaces"
                         readControlSurfaces(ctrlsurfdata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_AVIONICS1_DATA
+            Case P3Data.REQUEST_AVIONICS_CHANNEL1
                 Dim avionics1data As Avionics_Channel1_Data = CType(data.dwData(0), Avionics_Channel1_Data)
                 Select Case frmMain.cboPage.Text
                     Case "Avionics"
                         readAvionics1(avionics1data)
                 End Select
 
-            Case P3Data.DATA_REQUEST_AVIONICS2_DATA
+            Case P3Data.REQUEST_AVIONICS_CHANNEL2
                 Dim avionics2data As Avionics_Channel2_Data = CType(data.dwData(0), Avionics_Channel2_Data)
                 Select Case frmMain.cboPage.Text
                     Case "Avionics"
                         readAvionics2(avionics2data)
                 End Select
 
-            Case P3Data.DATA_REQUEST_ELECTRICAL_DATA
+            Case P3Data.REQUEST_ELECTRICAL
                 Dim electrdata As Electrical_Data = CType(data.dwData(0), Electrical_Data)
                 Select Case frmMain.cboPage.Text
                     Case "Electrical"
                         readElectrical(electrdata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_GENERATOR2_DATA
+            Case P3Data.REQUEST_GEN2
                 Select Case frmMain.cboPage.Text
                     Case "Electrical"
                         Dim gendata2 As Gen2_Data = CType(data.dwData(0), Gen2_Data)
@@ -600,21 +600,21 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_GENERATOR3_DATA
+            Case P3Data.REQUEST_GEN3
                 Select Case frmMain.cboPage.Text
                     Case "Electrical"
                         Dim gendata3 As Gen3_Data = CType(data.dwData(0), Gen3_Data)
                         readGen3(gendata3)
                 End Select
 
-            Case P3Data.DATA_REQUEST_GENERATOR4_DATA
+            Case P3Data.REQUEST_GEN4
                 Select Case frmMain.cboPage.Text
                     Case "Electrical"
                         Dim gendata4 As Gen4_Data = CType(data.dwData(0), Gen4_Data)
                         readGen4(gendata4)
                 End Select
 
-            Case P3Data.DATA_REQUEST_UNDERCARRIAGE_STATUS
+            Case P3Data.REQUEST_UNDERCARRIAGE
                 Select Case frmMain.cboPage.Text
                     Case "Undercarriage"
                         Dim gearstatus As Undercarriage_Data = CType(data.dwData(0), Undercarriage_Data)
@@ -622,28 +622,28 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_ENVIRONMENT_DATA
+            Case P3Data.REQUEST_AIRCRAFT_ENVIRONMENT
                 Select Case frmMain.cboPage.Text
                     Case "Environment"
                         Dim envirodata As Environment_Data = CType(data.dwData(0), Environment_Data)
                         readEnvironment(envirodata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_GPS
+            Case P3Data.REQUEST_GPS
                 Select Case frmMain.cboPage.Text
                     Case "GPS"
                         Dim gpsdata As GPS_data = CType(data.dwData(0), GPS_data)
                         readGPS(gpsdata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_TIME
+            Case P3Data.REQUEST_TIME
                 Select Case frmMain.cboPage.Text
                     Case "Time"
                         Dim timedata As Time_Data = CType(data.dwData(0), Time_Data)
                         readTime(timedata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_AUTOPILOT
+            Case P3Data.REQUEST_AUTOPILOT
                 Dim apdata As Autopilot_Data = CType(data.dwData(0), Autopilot_Data)
                 Select Case frmMain.cboPage.Text
                     Case "Autopilot"
@@ -651,28 +651,28 @@ Module mdSimconnect
                 End Select
 
 
-            Case P3Data.DATA_REQUEST_HELICOPTER
+            Case P3Data.REQUEST_HELI
                 Select Case frmMain.cboPage.Text
                     Case "Helicopter"
                         Dim helidata As Heli_Data = CType(data.dwData(0), Heli_Data)
                         readHelicopter(helidata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_CABIN
+            Case P3Data.REQUEST_CABIN
                 Dim caindata As Cabin_Data = CType(data.dwData(0), Cabin_Data)
                 Select Case frmMain.cboPage.Text
                     Case "Cabin"
                         readCabin(caindata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_AIRCRAFT_MISC_DATA
+            Case P3Data.REQUEST_AIRCRAFT_MISC
                 Select Case frmMain.cboPage.Text
                     Case "Structural Data"
                         Dim miscdata As Aircraft_Misc_Data = CType(data.dwData(0), Aircraft_Misc_Data)
                         readAircraftMiscData(miscdata)
                 End Select
 
-            Case P3Data.DATA_REQUEST_PAYLOADDATA
+            Case P3Data.REQUEST_PAYLOAD_WEIGHT
                 ' Payload data does not depend on cboPage. It is read only when stations exist and
                 ' showAddData is 1.
                 If nPayloadStations > 0 And showAddData = 1 Then
@@ -680,7 +680,7 @@ Module mdSimconnect
                     readPayloadWeights(weightdata)
                 End If
 
-            Case P3Data.DATA_REQUEST_PAYLOADSTATIONS
+            Case P3Data.REQUEST_PAYLOAD_STATION
                 If nPayloadStations > 0 And showAddData = 1 Then
                     Dim stationdata As PayloadStations = CType(data.dwData(0), PayloadStations)
                     readPayloadStations(stationdata)
@@ -688,14 +688,14 @@ Module mdSimconnect
 
 
             ' Door data is read only when showAddData is 2, whatever page is shown.
-            Case P3Data.DATA_REQUEST_DOORDATA
+            Case P3Data.REQUEST_DOORS
                 Dim doordata As Doors_Data = CType(data.dwData(0), Doors_Data)
                 If showAddData = 2 Then
                     readDoors(doordata)
                 End If
 
 
-            Case P3Data.DATA_REQUEST_APU_DATA
+            Case P3Data.REQUEST_APU
                 Dim apudata As APU_Data = CType(data.dwData(0), APU_Data)
                 Select Case frmMain.cboPage.Text
                     Case "APU"
@@ -704,7 +704,7 @@ Module mdSimconnect
 
             ' ****** Scenario state data *******
 
-            Case P3Data.DATA_REQUEST_SIM_STATE
+            Case P3Data.REQUEST_SIM_STATE
                 Select Case frmMain.cboPage.Text
                     Case "Sim State"
                         Dim statedata As Sim_State_Data = CType(data.dwData(0), Sim_State_Data)
@@ -713,15 +713,15 @@ Module mdSimconnect
 
                 ' ********** Secondary data for scenario state **********
 
-            Case P3Data.DATA_REQUEST_NAV1_LATLONALT_DATA
+            Case P3Data.REQUEST_NAV_LATLONALT_CH1
                 Dim eyeData As Nav1_LatLonAlt_Data = CType(data.dwData(0), Nav1_LatLonAlt_Data)
                 readNav1LatLonAltState(eyeData)
 
-            Case P3Data.DATA_REQUEST_NAV2_LATLONALT_DATA
+            Case P3Data.REQUEST_NAV_LATLONALT_CH2
                 Dim eyeData As Nav2_LatLonAlt_Data = CType(data.dwData(0), Nav2_LatLonAlt_Data)
                 readNav2LatLonAltState(eyeData)
 
-            Case P3Data.DATA_REQUEST_CARRIER_DATA
+            Case P3Data.REQUEST_CARRIER
                 ' Carrier data is ignored unless the Carrier Operations page is selected.
                 If frmMain.cboPage.Text = "Carrier Operations" Then
                     Dim carrierdata As Carrier_Data = CType(data.dwData(0), Carrier_Data)

@@ -1704,6 +1704,16 @@ Module mdStruct
         Public magvar As Double
     End Structure
 
+    Public Structure TACAN_Facilities_Data
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=256)> Public icao As String
+        Public latitude As Double
+        Public longitude As Double
+        Public altitude As String
+        Public magvar As Double
+        Public channel As Integer
+        Public xyband As Integer
+    End Structure
+
     ''' <summary>
     ''' Holds the same eight positions as Nav1_LatLonAlt_Data, in the same order, flattened to 24
     ''' doubles. Inside a Structure, Dim declares Public members, so these fields are reachable from
