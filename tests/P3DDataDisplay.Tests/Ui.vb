@@ -9,6 +9,7 @@ Module Ui
 
     Private host As Form
     Private ReadOnly ready As New ManualResetEvent(False)
+    Private ReadOnly bin As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
     Private ReadOnly root As String = FindRoot()
 
     Sub Run(action As Action)
@@ -47,13 +48,14 @@ Module Ui
     End Function
 
     ''' <summary>
-    ''' A fresh main window in a new empty working folder (where p3d_dd.ini is kept), with the
+    ''' A fresh main window in a new working folder (the program's folder, with its data file), with the
     ''' simulator stopped; returns the folder.
     ''' </summary>
     Function NewMain() As String
         P3DDataDisplay.My.MyProject.Forms.frmMain = Nothing
         Dim folder As String = Path.Combine(Path.GetTempPath(), "p3ddd-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
+        File.Copy(Path.Combine(bin, "exceptions.txt"), Path.Combine(folder, "exceptions.txt"))
         Environment.CurrentDirectory = folder
         Environment.SetEnvironmentVariable("P3D_SIMULATOR", Path.Combine(folder, "sim", "simulator.ini"))
         Return folder
@@ -67,7 +69,7 @@ Module Ui
     End Function
 
     Private Function FindRoot() As String
-        Dim dir As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
+        Dim dir As String = bin
         Do Until Directory.Exists(Path.Combine(dir, "stubs"))
             dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
         Loop
