@@ -115,7 +115,7 @@ Partial Module mdReadData
             End If
             If count = 2 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit1 = 0 Then
+                If doors.exit2 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -124,7 +124,7 @@ Partial Module mdReadData
             End If
             If count = 3 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit3 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -133,7 +133,7 @@ Partial Module mdReadData
             End If
             If count = 4 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit4 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -142,7 +142,7 @@ Partial Module mdReadData
             End If
             If count = 5 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit5 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -151,7 +151,7 @@ Partial Module mdReadData
             End If
             If count = 6 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit6 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -160,7 +160,7 @@ Partial Module mdReadData
             End If
             If count = 7 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit7 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -169,7 +169,7 @@ Partial Module mdReadData
             End If
             If count = 8 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit8 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -178,7 +178,7 @@ Partial Module mdReadData
             End If
             If count = 9 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit9 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -187,7 +187,7 @@ Partial Module mdReadData
             End If
             If count = 10 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit10 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -196,7 +196,7 @@ Partial Module mdReadData
             End If
             If count = 11 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit1 = 0 Then
+                If doors.exit11 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -205,7 +205,7 @@ Partial Module mdReadData
             End If
             If count = 12 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit1 = 0 Then
+                If doors.exit12 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -214,7 +214,7 @@ Partial Module mdReadData
             End If
             If count = 13 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit13 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -223,7 +223,7 @@ Partial Module mdReadData
             End If
             If count = 14 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit14 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -232,7 +232,7 @@ Partial Module mdReadData
             End If
             If count = 15 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit15 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -241,7 +241,7 @@ Partial Module mdReadData
             End If
             If count = 16 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit16 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -250,7 +250,7 @@ Partial Module mdReadData
             End If
             If count = 17 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit17 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -259,7 +259,7 @@ Partial Module mdReadData
             End If
             If count = 18 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit18 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
@@ -268,7 +268,7 @@ Partial Module mdReadData
             End If
             If count = 19 Then
                 frmData.dgAddData(0, count).Value = count.ToString
-                If doors.exit0 = 0 Then
+                If doors.exit19 = 0 Then
                     frmData.dgAddData(1, count).Value = "Closed"
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
