@@ -618,8 +618,8 @@ Module mdConversions
 
         ' The fraction of a degree is split into whole minutes and whole seconds, both truncated.
         ' 47.75 gives 47 degrees, 45 minutes and 0 seconds.
-        luDeg = Math.Floor(latlon)
-        luMin = latlon - Math.Floor(latlon)
+        luDeg = Fix(latlon)
+        luMin = Math.Abs(latlon - luDeg)
         luMin = luMin * 60
         luSec = luMin
         luMin = Math.Floor(luMin)
@@ -629,7 +629,7 @@ Module mdConversions
         ' Any hemi other than hemi_lat or hemi_lon leaves latstr Nothing, and "&" then adds no
         ' hemisphere letter.
         If hemi = hemi_lat Then
-            If luDeg < 0 Then
+            If latlon < 0 Then
                 luDeg = Math.Abs(luDeg) 'convert to positive number
                 latstr = "S" 'If negative the location is to the South
             Else
@@ -638,7 +638,7 @@ Module mdConversions
         End If
 
         If hemi = hemi_lon Then
-            If luDeg < 0 Then
+            If latlon < 0 Then
                 luDeg = Math.Abs(luDeg) 'convert to positive number
                 latstr = "W" 'If negative the location is to the West
             Else
