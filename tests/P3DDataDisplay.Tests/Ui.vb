@@ -10,7 +10,7 @@ Module Ui
     Private host As Form
     Private ReadOnly ready As New ManualResetEvent(False)
     Private ReadOnly bin As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
-    Private ReadOnly root As String = FindRoot()
+    ReadOnly root As String = FindRoot()
 
     Sub Run(action As Action)
         If host Is Nothing Then
@@ -48,11 +48,17 @@ Module Ui
     End Function
 
     ''' <summary>
-    ''' A fresh main window in a new working folder (the program's folder, with its data file), with the
-    ''' simulator stopped; returns the folder.
+    ''' A fresh main window in a new working folder (the program's folder, with its data file), with
+    ''' the link closed and the simulator stopped; returns the folder.
     ''' </summary>
     Function NewMain() As String
+        P3DDataDisplay.closeConnection()
+        P3DDataDisplay.My.MyProject.Forms.frmData = Nothing
+        P3DDataDisplay.My.MyProject.Forms.frmError = Nothing
         P3DDataDisplay.My.MyProject.Forms.frmMain = Nothing
+        P3DDataDisplay.errorCheck = ""
+        P3DDataDisplay.stop_read = 0
+        P3DDataDisplay.arrTraffic = Nothing
         Dim folder As String = Path.Combine(Path.GetTempPath(), "p3ddd-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         File.Copy(Path.Combine(bin, "exceptions.txt"), Path.Combine(folder, "exceptions.txt"))
@@ -61,11 +67,63 @@ Module Ui
         Return folder
     End Function
 
+    ''' <summary>The default main window, shown.</summary>
+    Function Main() As P3DDataDisplay.frmMain
+        Main = P3DDataDisplay.My.MyProject.Forms.frmMain
+        Main.Show()
+    End Function
+
     ''' <summary>Starts the sample simulator in folder\sim; returns its state file.</summary>
     Function StartSimulator(folder As String) As String
         Dim sim As String = Path.Combine(folder, "sim")
         My.Computer.FileSystem.CopyDirectory(Path.Combine(root, "stubs", "sample"), sim, True)
         Return Path.Combine(sim, "simulator.ini")
+    End Function
+
+    ''' <summary>Starts the sample simulator and presses Connect until the aircraft shows.</summary>
+    Function Connect(folder As String) As String
+        Connect = StartSimulator(folder)
+        Main.btnConnect.PerformClick()
+        Assert.True(WaitFor(Function() Main.lblSimObject.Text = "SimObject: Sample Piston"), "not connected")
+    End Function
+
+    ''' <summary>Sets key=value in a section of the state file, as an edit of the running simulator.</summary>
+    Sub SetValue(stateFile As String, section As String, key As String, value As String)
+        Dim lines As New List(Of String)(File.ReadAllLines(stateFile))
+        Dim at As Integer = lines.IndexOf("[" & section & "]") + 1
+        lines.RemoveAll(Function(l) l.StartsWith(key & "="))
+        lines.Insert(at, key & "=" & value)
+        File.WriteAllLines(stateFile & ".new", lines)
+        File.Delete(stateFile)
+        File.Move(stateFile & ".new", stateFile)
+    End Sub
+
+    ''' <summary>The cell in column of the grid row whose first cell reads label.</summary>
+    Function Cell(grid As DataGridView, label As String, Optional column As Integer = 1) As String
+        For Each row As DataGridViewRow In grid.Rows
+            If CStr(row.Cells(0).Value) = label Then Return CStr(row.Cells(column).Value)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' From now on, answers each message box the program opens (Yes, else OK, else its first
+    ''' button) and keeps its text in the list returned.
+    ''' </summary>
+    Function AnswerMessages() As List(Of String)
+        Dim messages As New List(Of String)
+        Dim answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler answerer.Tick, Sub()
+                                      For Each box As P3DDataDisplay.cMsgBox In Application.OpenForms.OfType(Of P3DDataDisplay.cMsgBox)().ToList()
+                                          If Not box.Visible Then Continue For
+                                          messages.Add(box.sMessage)
+                                          Dim buttons As List(Of Button) = box.Controls.OfType(Of Button)().Where(Function(b) b.Visible).ToList()
+                                          Dim answer As Button = If(buttons.FirstOrDefault(Function(b) b.Text = "Yes"), If(buttons.FirstOrDefault(Function(b) b.Text = "OK"), buttons.First()))
+                                          answer.PerformClick()
+                                      Next
+                                  End Sub
+        answerer.Start()
+        Return messages
     End Function
 
     Private Function FindRoot() As String
