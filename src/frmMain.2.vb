@@ -104,7 +104,7 @@ Partial Public Class frmMain
         If cboPage.Text = "Avionics" Then
             dgLatLonAlt.Height = 150
             dgLatLonAlt.Visible = True
-            ' Column 1 holds the first receiver. Rows 1, 29 to 31, 33 and 62 are ADF, the outer,
+            ' Column 1 holds the first receiver. Rows 1, 57 to 59, 18 and 62 are ADF, the outer,
             ' middle and inner markers, VOR and TACAN. Any other row leaves the grid contents as
             ' they were.
             If col = 1 Then
@@ -135,7 +135,7 @@ Partial Public Class frmMain
                         dgLatLonAlt.Item(1, 4).Value = nav1LLA.adf_altitude
                     End If
                 End If
-                If row = 29 Then 'om
+                If row = 57 Then 'om
                     prepGrid2("Marker Beacon", "Data")
                     dgLatLonAlt.Item(1, 0).Value = "Outer"
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
@@ -154,7 +154,7 @@ Partial Public Class frmMain
                         dgLatLonAlt.Item(1, 3).Value = nav1LLA.om_altitude
                     End If
                 End If
-                If row = 30 Then 'mm
+                If row = 58 Then 'mm
                     prepGrid2("Marker Beacon", "Data")
                     dgLatLonAlt.Item(1, 0).Value = "Middle"
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
@@ -173,7 +173,7 @@ Partial Public Class frmMain
                         dgLatLonAlt.Item(1, 3).Value = nav1LLA.mm_altitude
                     End If
                 End If
-                If row = 31 Then 'im
+                If row = 59 Then 'im
                     prepGrid2("Marker Beacon", "Data")
                     dgLatLonAlt.Item(1, 0).Value = "Inner"
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
@@ -192,9 +192,9 @@ Partial Public Class frmMain
                         dgLatLonAlt.Item(1, 3).Value = nav1LLA.im_altitude
                     End If
                 End If
-                If row = 33 Then 'VOR 1
+                If row = 18 Then 'VOR 1
                     prepGrid2("VOR", "Data")
-                    dgLatLonAlt.Item(1, 0).Value = dgData.Item(1, 33).Value
+                    dgLatLonAlt.Item(1, 0).Value = dgData.Item(1, 18).Value
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
                         dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav1LLA.vor_latitude, hemi_lat)
                     Else
@@ -258,9 +258,9 @@ Partial Public Class frmMain
                 dgLatLonAlt.Height = 150
                 dgLatLonAlt.Visible = True
             End If
-            If row = 33 Then 'VOR 2
+            If row = 18 Then 'VOR 2
                 prepGrid2("VOR", "Data")
-                dgLatLonAlt.Item(1, 0).Value = dgData.Item(2, 33).Value
+                dgLatLonAlt.Item(1, 0).Value = dgData.Item(2, 18).Value
                 If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
                     dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav2LLA.vor_latitude, hemi_lat)
                 Else
