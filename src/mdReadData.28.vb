@@ -17,7 +17,7 @@ Partial Module mdReadData
 
         'Set up additional data grid view if it does not exist
         If frmData.dgAddData.Rows.Count < 2 Then
-            frmData.dgAddData.Columns("clData1").Width = 70
+            frmData.dgAddData.Columns("clData1").Width = 90
             frmData.dgAddData.Columns("clData2").Width = 70
             frmData.dgAddData.Columns(0).HeaderText = "Number"
             frmData.dgAddData.Columns(1).HeaderText = "Open/Closed"
@@ -290,7 +290,7 @@ Partial Module mdReadData
         'Set up additional data grid view if it does not exist
 
         If frmData.dgAddData.Rows.Count < 2 Then
-            frmData.dgAddData.Columns("clData1").Width = 70
+            frmData.dgAddData.Columns("clData1").Width = 90
             frmData.dgAddData.Columns("clData2").Width = 120
             frmData.dgAddData.Columns(0).HeaderText = "Number"
             frmData.dgAddData.Columns(1).HeaderText = "Name"

@@ -29,7 +29,7 @@ Partial Module mdReadData
             frmMain.dgFacilities.Columns(5).HeaderText = "Frequency"
             frmMain.dgFacilities.Columns(1).Width = 130
             frmMain.dgFacilities.Columns(2).Width = 130
-            frmMain.dgFacilities.Columns(3).Width = 40
+            frmMain.dgFacilities.Columns(3).Width = 50
             frmMain.dgFacilities.Columns(4).Width = 60
             frmMain.dgFacilities.Columns(5).Width = 70
             frmMain.dgFacilities.Columns(6).Visible = False

@@ -53,7 +53,7 @@ Partial Module mdReadData
                 '  Change column widths
                 .dgFacilities.Columns(1).Width = 130
                 .dgFacilities.Columns(2).Width = 130
-                .dgFacilities.Columns(3).Width = 40
+                .dgFacilities.Columns(3).Width = 50
                 .dgFacilities.Columns(4).Width = 60
                 .dgFacilities.Columns(5).Width = 70
                 .dgFacilities.Columns(6).Visible = False
