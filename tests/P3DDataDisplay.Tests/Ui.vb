@@ -59,6 +59,11 @@ Module Ui
         P3DDataDisplay.errorCheck = ""
         P3DDataDisplay.stop_read = 0
         P3DDataDisplay.arrTraffic = Nothing
+        P3DDataDisplay.pageLoad = -1
+        P3DDataDisplay.facLoad = -1
+        P3DDataDisplay.prevObject = Nothing
+        P3DDataDisplay.currentPage = Nothing
+        P3DDataDisplay.showAddData = 0
         Dim folder As String = Path.Combine(Path.GetTempPath(), "p3ddd-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         File.Copy(Path.Combine(bin, "exceptions.txt"), Path.Combine(folder, "exceptions.txt"))

@@ -1,0 +1,93 @@
+Public Class PageTests
+
+    Private Shared Function ShowPage(folder As String, page As String, ParamArray units As ComboBox()) As P3DDataDisplay.frmMain
+        Dim main As P3DDataDisplay.frmMain = Ui.Main()
+        main.btnAll.PerformClick()
+        main.cboPage.SelectedItem = page
+        For Each unit As ComboBox In units
+            If unit.SelectedIndex = -1 Then unit.SelectedIndex = 0
+        Next
+        Return main
+    End Function
+
+    Private Shared Sub ClickCell(grid As DataGridView, column As Integer, row As Integer)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(column, row)})
+    End Sub
+
+    <Fact>
+    Public Sub PageShowsTheSimulatorsValuesInTheChosenUnitsAndFollowsThem()
+        Ui.Run(Sub()
+                   Dim folder As String = Ui.NewMain()
+                   Dim stateFile As String = Ui.Connect(folder)
+                   Dim main As P3DDataDisplay.frmMain = Ui.Main()
+                   main.cboAltitude.SelectedItem = "Metres"
+                   ShowPage(folder, "Aircraft Status", main.cboSpeedValue, main.cboBaro, main.cboStatusLatLon)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Altitude") = "457.20"), Ui.Cell(main.dgData, "Altitude"))
+                   Assert.Equal("N123SP", Ui.Cell(main.dgData, "ATC id"))
+                   Ui.SetValue(stateFile, "User", "PLANE ALTITUDE", "2000")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Altitude") = "609.60"), Ui.Cell(main.dgData, "Altitude"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChosenPageShowsItsReadersValuesFromDataAndFromEvents()
+        Ui.Run(Sub()
+                   Dim folder As String = Ui.NewMain()
+                   Dim stateFile As String = Ui.Connect(folder)
+                   Dim main As P3DDataDisplay.frmMain = ShowPage(folder, "Electrical")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Main bus volts") = "28.10"))
+
+                   main.cboPage.SelectedItem = "Sim State"
+                   Ui.SetValue(stateFile, "Simulator", "Pause", "1")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Sim paused") = "true"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AvionicsCellsOpenThePositionGridInTheChosenUnits()
+        Ui.Run(Sub()
+                   Dim folder As String = Ui.NewMain()
+                   Ui.Connect(folder)
+                   Dim main As P3DDataDisplay.frmMain = Ui.Main()
+                   main.cboAvionicsLatLon.SelectedItem = "Decimal"
+                   main.cboAvionicsAlt.SelectedItem = "Feet"
+                   ShowPage(folder, "Avionics", main.cboAvionicsASI, main.cboAvionicsDist)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "ADF name") = "Sample Beacon"))
+
+                   ClickCell(main.dgData, 1, 1)
+                   Assert.True(main.dgLatLonAlt.Visible)
+                   Assert.Equal("ADF", main.dgLatLonAlt.Columns(0).HeaderText)
+                   Assert.Equal("Sample Beacon", Ui.Cell(main.dgLatLonAlt, "Name"))
+                   Assert.Equal(47.4651, CDbl(Ui.Cell(main.dgLatLonAlt, "Latitude")), 6)
+                   Assert.Equal(380, CDbl(Ui.Cell(main.dgLatLonAlt, "Altitude")), 6)
+                   main.cboAvionicsAlt.SelectedItem = "Metres"
+                   Assert.Equal(115.824, CDbl(Ui.Cell(main.dgLatLonAlt, "Altitude")), 3)
+
+                   ClickCell(main.dgData, 1, main.dgData.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Marker beacon (outer)").Index)
+                   Assert.Equal("Marker Beacon", main.dgLatLonAlt.Columns(0).HeaderText)
+                   Assert.Equal("Outer", Ui.Cell(main.dgLatLonAlt, "Name"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CabinExitsOpenTheExitsWindowWithEachExitsState()
+        Ui.Run(Sub()
+                   Dim folder As String = Ui.NewMain()
+                   Ui.Connect(folder)
+                   Dim main As P3DDataDisplay.frmMain = Ui.Main()
+                   ShowPage(folder, "Cabin", main.cboCabinAltitude, main.cboCabinDiff, main.cboCabinRate)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Number of exits") = "3"))
+
+                   ClickCell(main.dgData, 1, 4)
+                   Dim exits As P3DDataDisplay.frmData = P3DDataDisplay.My.MyProject.Forms.frmData
+                   Assert.False(main.Enabled)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(exits.dgAddData, "2", 2) = "Emergency"))
+                   Assert.Equal({"Closed", "Closed", "Open"}, {Ui.Cell(exits.dgAddData, "0"), Ui.Cell(exits.dgAddData, "1"), Ui.Cell(exits.dgAddData, "2")})
+                   Assert.Equal({"Main", "Cargo"}, {Ui.Cell(exits.dgAddData, "0", 2), Ui.Cell(exits.dgAddData, "1", 2)})
+
+                   exits.btnClose.PerformClick()
+                   Assert.True(main.Enabled)
+               End Sub)
+    End Sub
+
+End Class
