@@ -79,7 +79,7 @@ Module mdSimconnect
 
             ' Both helper tools must sit in the current directory. If either check fails, the
             ' database button is disabled and no runway data is loaded.
-            If Not My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "\lorbysceneryexport.exe") Then
+            If Not My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "\LorbySceneryExport.exe") Then
                 checkValue = "Makerwys.exe detected but LorbySceneryExport.exe is" & vbNewLine
                 checkValue = checkValue & "missing. Please copy LorbySceneryExport.exe into" & vbNewLine
                 checkValue = checkValue & "the Prepar3D Data Display folder." & vbNewLine
