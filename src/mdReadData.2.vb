@@ -44,9 +44,9 @@ Partial Module mdReadData
             frmMain.dgFacilities.Columns(5).Visible = False
             frmMain.dgFacilities.Columns(6).Visible = False
 
-            ' Row 0 acts as the template. Adding length - 1 clones gives one row per airport. An
-            ' empty rgdata adds no rows.
-            For i = 0 To rgdata.length - 2
+            ' Row 0, the grid's new row, acts as the template. Adding length clones gives one row per
+            ' airport, with the new row left below them. An empty rgdata adds no rows.
+            For i = 0 To rgdata.length - 1
                 Dim newRow As DataGridViewRow = frmMain.dgFacilities.Rows(0).Clone
                 frmMain.dgFacilities.Rows.Add(newRow)
             Next

@@ -55,7 +55,7 @@ Partial Module mdReadData
 
             ' *** add grid rows for facilities data ***
 
-            For ctr = 0 To rgdata.length - 2
+            For ctr = 0 To rgdata.length - 1
                 ' Adds length - 1 copies of row 0, giving one row per entry. For example, 5
                 ' entries add 4 clones.
                 Dim row As DataGridViewRow = frmMain.dgFacilities.Rows(0).Clone

@@ -34,7 +34,7 @@ Partial Module mdReadData
             frmMain.dgFacilities.Columns(5).Width = 70
             frmMain.dgFacilities.Columns(6).Visible = False
             ' Fill in empty rows.
-            For i = 0 To rgdata.length - 2
+            For i = 0 To rgdata.length - 1
                 ' The grid keeps row 0, so cloning it length - 1 times gives one row per beacon.
                 Dim newrowfac As DataGridViewRow = frmMain.dgFacilities.Rows(0).Clone
                 frmMain.dgFacilities.Rows.Add(newrowfac)

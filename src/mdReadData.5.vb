@@ -59,9 +59,9 @@ Partial Module mdReadData
                 .dgFacilities.Columns(6).Visible = False
 
                 '  Clone rows to display all data
-                For I = 0 To rgdata.length - 2
-                    ' Row 0 serves as the template, so adding length-1 clones leaves one grid row
-                    ' per beacon record.
+                For I = 0 To rgdata.length - 1
+                    ' Row 0, the grid's new row, serves as the template, so adding length clones
+                    ' leaves one grid row per beacon record.
                     Dim row As DataGridViewRow = CType(.dgFacilities.Rows(0).Clone, DataGridViewRow)
                     .dgFacilities.Rows.Add(row)
                 Next I

@@ -39,10 +39,10 @@ Partial Module mdReadData
             frmMain.dgFacilities.Columns(5).Width = 60
             frmMain.dgFacilities.Columns(6).Width = 60
 
-            ' Row 0 serves as the template and is already in the grid, so length-1 clones give one
-            ' row per facility. For example, 5 beacons give row 0 plus 4 clones. With an empty
-            ' array the loop does not run.
-            For n = 0 To CInt(rgdata.length - 2)
+            ' Row 0, the grid's new row, serves as the template, so length clones give one row per
+            ' facility, with the new row left below them. For example, 5 beacons give 5 clones.
+            ' With an empty array the loop does not run.
+            For n = 0 To CInt(rgdata.length - 1)
                 Dim SampleRow As DataGridViewRow = CType(frmMain.dgFacilities.Rows(0).Clone(), DataGridViewRow)
                 frmMain.dgFacilities.Rows.Add(SampleRow)
             Next
