@@ -10,7 +10,7 @@ Module Ui
     Private host As Form
     Private ReadOnly ready As New ManualResetEvent(False)
     Private ReadOnly bin As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
-    ReadOnly root As String = FindRoot()
+    Friend ReadOnly root As String = FindRoot()
 
     Sub Run(action As Action)
         If host Is Nothing Then
