@@ -8,6 +8,7 @@ Imports System.Threading
 Module Ui
 
     Private host As Form
+    Private answerer As System.Windows.Forms.Timer
     Private ReadOnly ready As New ManualResetEvent(False)
     Private ReadOnly bin As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
     Friend ReadOnly root As String = FindRoot()
@@ -113,11 +114,12 @@ Module Ui
 
     ''' <summary>
     ''' From now on, answers each message box the program opens (Yes, else OK, else its first
-    ''' button) and keeps its text in the list returned.
+    ''' button) and keeps its text in the list returned, in place of any earlier list.
     ''' </summary>
     Function AnswerMessages() As List(Of String)
         Dim messages As New List(Of String)
-        Dim answerer As New System.Windows.Forms.Timer With {.Interval = 100}
+        If answerer IsNot Nothing Then answerer.Dispose()
+        answerer = New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler answerer.Tick, Sub()
                                       For Each box As P3DDataDisplay.cMsgBox In Application.OpenForms.OfType(Of P3DDataDisplay.cMsgBox)().ToList()
                                           If Not box.Visible Then Continue For
