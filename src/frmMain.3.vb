@@ -106,20 +106,6 @@ Partial Public Class frmMain
         grpFacilities.Visible = True
     End Sub
 
-    Private Sub cboFacAlt_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboFacAlt.SelectedIndexChanged
-        If cboFacAlt.Text <> "" Then
-            cboFacAlt.ForeColor = Color.MediumBlue
-            cboFacAlt.BackColor = Color.White
-        End If
-    End Sub
-
-    Private Sub cboFacLatLon_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboFacLatLon.SelectedIndexChanged
-        If cboFacLatLon.Text <> "" Then
-            cboFacLatLon.ForeColor = Color.MediumBlue
-            cboFacLatLon.BackColor = Color.White
-        End If
-    End Sub
-
     Private Sub lstICAO_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstICAO.SelectedIndexChanged
         cboFacRwy.Items.Clear()
         cboFacRwy.Text = ""
@@ -197,26 +183,23 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' A made unit choice is shown in blue on white, as cboTfrSpeed_SelectedIndexChanged does; the
+    ''' readers redraw in the new unit.
+    ''' </summary>
+    Private Sub unitChoice_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboFacAlt.SelectedIndexChanged, cboFacLatLon.SelectedIndexChanged, cboTfrRadius.SelectedIndexChanged, cboTrfAlt.SelectedIndexChanged, cboTrfLatLon.SelectedIndexChanged
+        Dim unit As ComboBox = sender
+        If unit.Text <> "" Then
+            unit.ForeColor = Color.MediumBlue
+            unit.BackColor = Color.White
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The radius unit is also the one whose cap udRadius_ValueChanged applies.
+    ''' </summary>
     Private Sub cboTfrRadius_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTfrRadius.SelectedIndexChanged
-        If cboTfrRadius.Text <> "" Then
-            cboTfrRadius.ForeColor = Color.MediumBlue
-            cboTfrRadius.BackColor = Color.White
-        End If
         udRadius_ValueChanged(sender, e)
-    End Sub
-
-    Private Sub cboTrfAlt_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTrfAlt.SelectedIndexChanged
-        If cboTrfAlt.Text <> "" Then
-            cboTrfAlt.ForeColor = Color.MediumBlue
-            cboTrfAlt.BackColor = Color.White
-        End If
-    End Sub
-
-    Private Sub cboTrfLatLon_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTrfLatLon.SelectedIndexChanged
-        If cboTrfLatLon.Text <> "" Then
-            cboTrfLatLon.ForeColor = Color.MediumBlue
-            cboTrfLatLon.BackColor = Color.White
-        End If
     End Sub
 
     Private Sub tmrPingTraffic_Tick(sender As Object, e As EventArgs) Handles tmrPingTraffic.Tick

@@ -1,6 +1,6 @@
 Public Class PageTests
 
-    Private Shared Function ShowPage(folder As String, page As String, ParamArray units As ComboBox()) As P3DDataDisplay.frmMain
+    Private Shared Function ShowPage(page As String, ParamArray units As ComboBox()) As P3DDataDisplay.frmMain
         Dim main As P3DDataDisplay.frmMain = Ui.Main()
         main.btnAll.PerformClick()
         main.cboPage.SelectedItem = page
@@ -21,7 +21,7 @@ Public Class PageTests
                    Dim stateFile As String = Ui.Connect(folder)
                    Dim main As P3DDataDisplay.frmMain = Ui.Main()
                    main.cboAltitude.SelectedItem = "Metres"
-                   ShowPage(folder, "Aircraft Status", main.cboSpeedValue, main.cboBaro, main.cboStatusLatLon)
+                   ShowPage("Aircraft Status", main.cboSpeedValue, main.cboBaro, main.cboStatusLatLon)
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Altitude") = "457.20"), Ui.Cell(main.dgData, "Altitude"))
                    Assert.Equal("N123SP", Ui.Cell(main.dgData, "ATC id"))
                    Ui.SetValue(stateFile, "User", "PLANE ALTITUDE", "2000")
@@ -34,7 +34,7 @@ Public Class PageTests
         Ui.Run(Sub()
                    Dim folder As String = Ui.NewMain()
                    Dim stateFile As String = Ui.Connect(folder)
-                   Dim main As P3DDataDisplay.frmMain = ShowPage(folder, "Electrical")
+                   Dim main As P3DDataDisplay.frmMain = ShowPage("Electrical")
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Main bus volts") = "28.10"))
 
                    main.cboPage.SelectedItem = "Sim State"
@@ -51,7 +51,7 @@ Public Class PageTests
                    Dim main As P3DDataDisplay.frmMain = Ui.Main()
                    main.cboAvionicsLatLon.SelectedItem = "Decimal"
                    main.cboAvionicsAlt.SelectedItem = "Feet"
-                   ShowPage(folder, "Avionics", main.cboAvionicsASI, main.cboAvionicsDist)
+                   ShowPage("Avionics", main.cboAvionicsASI, main.cboAvionicsDist)
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "ADF name") = "Sample Beacon"))
 
                    ClickCell(main.dgData, 1, 1)
@@ -75,7 +75,7 @@ Public Class PageTests
                    Dim folder As String = Ui.NewMain()
                    Ui.Connect(folder)
                    Dim main As P3DDataDisplay.frmMain = Ui.Main()
-                   ShowPage(folder, "Cabin", main.cboCabinAltitude, main.cboCabinDiff, main.cboCabinRate)
+                   ShowPage("Cabin", main.cboCabinAltitude, main.cboCabinDiff, main.cboCabinRate)
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Number of exits") = "3"))
 
                    ClickCell(main.dgData, 1, 4)
