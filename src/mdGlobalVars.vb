@@ -20,10 +20,10 @@ Module mdGlobalVars
     ''' them or reading Length before that throws.
     ''' </summary>
     Friend arrExceptions() As String
-    Friend selector1Mask() As String
-    Friend selector2Mask() As String
-    Friend selector3Mask() As String
-    Friend selector4Mask() As String
+    Friend selector1Mask() As String = {}
+    Friend selector2Mask() As String = {}
+    Friend selector3Mask() As String = {}
+    Friend selector4Mask() As String = {}
     Friend arrTraffic() As String = Nothing
     Friend prevCat As String = Nothing
     Friend stop_read As Integer = 0

@@ -13,11 +13,12 @@ Partial Module mdReadData
         ' earlier row never carries into the next one.
         Dim text_value As String = Nothing
 
-        ' Nothing is written unless there are at least two engines and both unit boxes hold a
-        ' selection. Otherwise the column keeps whatever it showed before. If nPropItems is above
-        ' 17, the extra passes match no branch. If it is below 17, the later rows are left
-        ' unwritten.
-        If noEngines >= 2 AndAlso (frmMain.cboPropAngles.Text <> "" And frmMain.cboPropThrust.Text <> "") Then
+        ' Nothing is written unless readProp1 has built the rows (pageLoad 4; it builds none for
+        ' the engine types it shows as "No Data"), there are at least two engines and both unit
+        ' boxes hold a selection. Otherwise the column keeps whatever it showed before. If
+        ' nPropItems is above 17, the extra passes match no branch. If it is below 17, the later
+        ' rows are left unwritten.
+        If pageLoad = 4 AndAlso noEngines >= 2 AndAlso (frmMain.cboPropAngles.Text <> "" And frmMain.cboPropThrust.Text <> "") Then
 
             For count = 0 To nPropItems - 1
 
@@ -194,9 +195,9 @@ Partial Module mdReadData
         Dim count As Integer = 0
         Dim text_value As String = Nothing
 
-        ' Requires at least three engines and both unit selections. Otherwise column 3 keeps its
-        ' previous contents.
-        If noEngines >= 3 AndAlso (frmMain.cboPropAngles.Text <> "" And frmMain.cboPropThrust.Text <> "") Then
+        ' Requires readProp1's rows, at least three engines and both unit selections. Otherwise
+        ' column 3 keeps its previous contents.
+        If pageLoad = 4 AndAlso noEngines >= 3 AndAlso (frmMain.cboPropAngles.Text <> "" And frmMain.cboPropThrust.Text <> "") Then
 
             For count = 0 To nPropItems - 1
 
@@ -362,9 +363,9 @@ Partial Module mdReadData
         Dim count As Integer = 0
         Dim text_value As String = Nothing
 
-        ' Requires at least four engines and both unit selections. Otherwise column 4 keeps its
-        ' previous contents.
-        If noEngines >= 4 AndAlso (frmMain.cboPropAngles.Text <> "" And frmMain.cboPropThrust.Text <> "") Then
+        ' Requires readProp1's rows, at least four engines and both unit selections. Otherwise
+        ' column 4 keeps its previous contents.
+        If pageLoad = 4 AndAlso noEngines >= 4 AndAlso (frmMain.cboPropAngles.Text <> "" And frmMain.cboPropThrust.Text <> "") Then
 
             For count = 0 To nPropItems - 1
 

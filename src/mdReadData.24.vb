@@ -8,12 +8,12 @@ Partial Module mdReadData
     Public Sub readGPS(ByVal gps As mdStruct.GPS_data)
 
         Dim i As Integer = 0
-        ' Every row goes through this one Double, including flags and counts. A count of 3 is
-        ' therefore shown as "3.00" by the "##0.00" format, and a flag is tested through its
-        ' Double text.
+        ' Every row but the current position goes through this one Double, including flags and
+        ' counts. A count of 3 is therefore shown as "3.00" by the "##0.00" format, and a flag is
+        ' tested through its Double text.
         Dim Val As Double = 0
-        ' This holds the text for the yes/no, true/false and coded rows. It is reassigned in each
-        ' branch that uses it before being written to the grid.
+        ' This holds the text for the current position, the yes/no, true/false and coded rows. It
+        ' is reassigned in each branch that uses it before being written to the grid.
         Dim aValString As String = Nothing
 
         ' All three values at zero is read as "no data yet", so an aircraft genuinely at 0,0 with
@@ -139,23 +139,23 @@ Partial Module mdReadData
                     If i = 0 Then
                         'Current latitude
                         If LCase(frmMain.cboGPSLatLon.Text) = "deg-min" Then
-                            Val = convLatLonDecToNative(gps.currlat, hemi_lat)
+                            aValString = convLatLonDecToNative(gps.currlat, hemi_lat)
                         Else
-                            Val = gps.currlat
+                            aValString = gps.currlat.ToString
                         End If
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString
+                        frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 1 Then
                         'Current longitude
                         If LCase(frmMain.cboGPSLatLon.Text) = "deg-min" Then
-                            Val = convLatLonDecToNative(gps.currlon, hemi_lon)
+                            aValString = convLatLonDecToNative(gps.currlon, hemi_lon)
                         Else
-                            Val = gps.currlon
+                            aValString = gps.currlon.ToString
                         End If
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString
+                        frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 2 Then

@@ -14,6 +14,30 @@ Public Class PageTests
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(column, row)})
     End Sub
 
+    ''' <summary>Chooses each page of the list in turn, with the first choice of each of its unit boxes.</summary>
+    Private Shared Sub ShowEveryPage(main As P3DDataDisplay.frmMain)
+        main.btnAll.PerformClick()
+        For Each page As String In main.cboPage.Items.Cast(Of String)().ToList()
+            main.cboPage.SelectedItem = page
+            Dim group As GroupBox = main.pnlOptions.Controls.OfType(Of GroupBox)().First(Function(g) g.Visible)
+            ShowPage(page, group.Controls.OfType(Of ComboBox)().ToArray())
+            Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText <> ""), page)
+            Ui.WaitFor(Function() False, 0.3)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub EveryPageShowsForTheSampleAircraftAndForATwinJet()
+        Ui.Run(Sub()
+                   Dim stateFile As String = Ui.Connect(Ui.NewMain())
+                   ShowEveryPage(Ui.Main())
+                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "1")
+                   Ui.SetValue(stateFile, "User", "NUMBER OF ENGINES", "2")
+                   Assert.True(Ui.WaitFor(Function() P3DDataDisplay.eng_type = 1 And P3DDataDisplay.noEngines = 2))
+                   ShowEveryPage(Ui.Main())
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub PageShowsTheSimulatorsValuesInTheChosenUnitsAndFollowsThem()
         Ui.Run(Sub()

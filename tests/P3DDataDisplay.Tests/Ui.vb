@@ -65,6 +65,8 @@ Module Ui
         P3DDataDisplay.prevObject = Nothing
         P3DDataDisplay.currentPage = Nothing
         P3DDataDisplay.showAddData = 0
+        P3DDataDisplay.rownumber = -1
+        P3DDataDisplay.colnumber = -1
         Dim folder As String = Path.Combine(Path.GetTempPath(), "p3ddd-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         File.Copy(Path.Combine(bin, "exceptions.txt"), Path.Combine(folder, "exceptions.txt"))
