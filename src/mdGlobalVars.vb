@@ -107,5 +107,5 @@ Module mdGlobalVars
     Friend nPayloadStations As Integer = 0
     Friend nAPUItems As Integer = 6
     Friend nSimStateItems As Integer = 9
-    Friend nCarrierItems As Integer = 62
+    Friend nCarrierItems As Integer = 63
 End Module

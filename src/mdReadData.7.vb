@@ -12,6 +12,7 @@ Partial Module mdReadData
         Dim temp As Double = 0
         Dim sTemp As String = vbNullString
         Static no_cats As Integer = 0
+        Static tail As Integer = 0
         Dim i As Integer = 0
         Dim y As Integer = 0
 
@@ -48,6 +49,9 @@ Partial Module mdReadData
             ' carrier.no_catapults changes which values are written below but adds or removes no
             ' rows.
             pageLoad = 21
+            ' The seven tail rows follow the last catapult block, from row 32 + 6 x catapults
+            ' (four blocks for any count above 3); tail keeps that row for the later calls.
+            tail = 32 + 6 * Math.Min(no_cats, 4)
 
             ' The three data columns carry latitude, longitude and altitude for the position rows,
             ' so all of them are shown.
@@ -973,6 +977,9 @@ Partial Module mdReadData
                         frmMain.dgData.Item(3, i).Value = "Alt: " & temp.ToString
                     End If
                 End If
+
+                ' Values 56 to 62 go to the seven tail rows of the layout that was built.
+                y = tail + i - 56
 
                 If i = 56 Then
                     temp = carrier.cable_caught

@@ -94,6 +94,24 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub CarrierTailRowsShowTheirOwnValuesAfterTwoCatapults()
+        Ui.Run(Sub()
+                   Dim stateFile As String = Ui.Connect(Ui.NewMain())
+                   Dim tail As New Dictionary(Of String, String) From {{"CABLE CAUGHT BY TAILHOOK", "25"}, {"HOLDBACK BAR INSTALLED", "1"}, {"LAUNCHBAR POSITION", "50"}, {"LAUNCHBAR SWITCH", "1"},
+                                                                      {"LAUNCHBAR HELD EXTENDED", "0"}, {"SURFACE RELATIVE GROUND SPEED", "30"}, {"TAILHOOK HANDLE", "1"}, {"NUMBER OF CATAPULTS", "2"}}
+                   For Each value As KeyValuePair(Of String, String) In tail
+                       Ui.SetValue(stateFile, "User", value.Key, value.Value)
+                   Next
+                   Dim main As P3DDataDisplay.frmMain = Ui.Main()
+                   main.cboCarrierRelSpeed.SelectedItem = "Feet per second"
+                   ShowPage("Carrier Operations")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Tailhook handle") = "extended"))
+                   Assert.Equal({"25", "yes", "50", "on", "no", "30"}, {"Cable caught by tail hook (pct)", "Holdback bar installed", "Launchbar position  (pct)", "Launchbar switch", "Launchbar held extended", "Surface relative ground speed"}.Select(Function(l) Ui.Cell(main.dgData, l)))
+                   Assert.Null(Ui.Cell(main.dgData, "Number of catapults"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CabinExitsOpenTheExitsWindowWithEachExitsState()
         Ui.Run(Sub()
                    Dim folder As String = Ui.NewMain()
