@@ -110,9 +110,9 @@ Partial Public Class frmMain
             If col = 1 Then
                 If row = 1 Then 'ADF 1
                     prepGrid2("ADF", "Data")
-                    ' The ADF grid fills five rows, with two cells copied from dgData rows 1 and
-                    ' 2, so altitude goes in row 4. The other grids use four rows, with altitude
-                    ' in row 3.
+                    ' Every grid writes under prepGrid2's labels: Name, Ident, Latitude, Longitude
+                    ' and Altitude in rows 0 to 4. The ADF grid copies its name and ident from
+                    ' dgData rows 1 and 2; the others leave Ident empty.
                     dgLatLonAlt.Item(1, 0).Value = dgData.Item(1, 1).Value
                     dgLatLonAlt.Item(1, 1).Value = dgData.Item(1, 2).Value
                     ' The text match ignores case. Values go through convLatLonDecToNative only
@@ -139,95 +139,95 @@ Partial Public Class frmMain
                     prepGrid2("Marker Beacon", "Data")
                     dgLatLonAlt.Item(1, 0).Value = "Outer"
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav1LLA.om_latitude, hemi_lat)
+                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.om_latitude, hemi_lat)
                     Else
-                        dgLatLonAlt.Item(1, 1).Value = nav1LLA.om_latitude
+                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.om_latitude
                     End If
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.om_longitude, hemi_lon)
+                        dgLatLonAlt.Item(1, 3).Value = convLatLonDecToNative(nav1LLA.om_longitude, hemi_lon)
                     Else
-                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.om_longitude
+                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.om_longitude
                     End If
                     If LCase(cboAvionicsAlt.Text) = "metres" Then
-                        dgLatLonAlt.Item(1, 3).Value = FT_to_MTR(nav1LLA.om_altitude)
+                        dgLatLonAlt.Item(1, 4).Value = FT_to_MTR(nav1LLA.om_altitude)
                     Else
-                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.om_altitude
+                        dgLatLonAlt.Item(1, 4).Value = nav1LLA.om_altitude
                     End If
                 End If
                 If row = 58 Then 'mm
                     prepGrid2("Marker Beacon", "Data")
                     dgLatLonAlt.Item(1, 0).Value = "Middle"
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav1LLA.mm_latitude, hemi_lat)
+                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.mm_latitude, hemi_lat)
                     Else
-                        dgLatLonAlt.Item(1, 1).Value = nav1LLA.mm_latitude
+                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.mm_latitude
                     End If
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.mm_longitude, hemi_lon)
+                        dgLatLonAlt.Item(1, 3).Value = convLatLonDecToNative(nav1LLA.mm_longitude, hemi_lon)
                     Else
-                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.mm_longitude
+                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.mm_longitude
                     End If
                     If LCase(cboAvionicsAlt.Text) = "metres" Then
-                        dgLatLonAlt.Item(1, 3).Value = FT_to_MTR(nav1LLA.mm_altitude)
+                        dgLatLonAlt.Item(1, 4).Value = FT_to_MTR(nav1LLA.mm_altitude)
                     Else
-                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.mm_altitude
+                        dgLatLonAlt.Item(1, 4).Value = nav1LLA.mm_altitude
                     End If
                 End If
                 If row = 59 Then 'im
                     prepGrid2("Marker Beacon", "Data")
                     dgLatLonAlt.Item(1, 0).Value = "Inner"
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav1LLA.im_latitude, hemi_lat)
+                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.im_latitude, hemi_lat)
                     Else
-                        dgLatLonAlt.Item(1, 1).Value = nav1LLA.im_latitude
+                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.im_latitude
                     End If
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.im_longitude, hemi_lon)
+                        dgLatLonAlt.Item(1, 3).Value = convLatLonDecToNative(nav1LLA.im_longitude, hemi_lon)
                     Else
-                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.im_longitude
+                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.im_longitude
                     End If
                     If LCase(cboAvionicsAlt.Text) = "metres" Then
-                        dgLatLonAlt.Item(1, 3).Value = FT_to_MTR(nav1LLA.im_altitude)
+                        dgLatLonAlt.Item(1, 4).Value = FT_to_MTR(nav1LLA.im_altitude)
                     Else
-                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.im_altitude
+                        dgLatLonAlt.Item(1, 4).Value = nav1LLA.im_altitude
                     End If
                 End If
                 If row = 18 Then 'VOR 1
                     prepGrid2("VOR", "Data")
                     dgLatLonAlt.Item(1, 0).Value = dgData.Item(1, 18).Value
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav1LLA.vor_latitude, hemi_lat)
+                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.vor_latitude, hemi_lat)
                     Else
-                        dgLatLonAlt.Item(1, 1).Value = nav1LLA.vor_latitude
+                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.vor_latitude
                     End If
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.vor_longitude, hemi_lon)
+                        dgLatLonAlt.Item(1, 3).Value = convLatLonDecToNative(nav1LLA.vor_longitude, hemi_lon)
                     Else
-                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.vor_longitude
+                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.vor_longitude
                     End If
                     If LCase(cboAvionicsAlt.Text) = "metres" Then
-                        dgLatLonAlt.Item(1, 3).Value = FT_to_MTR(nav1LLA.vor_altitude)
+                        dgLatLonAlt.Item(1, 4).Value = FT_to_MTR(nav1LLA.vor_altitude)
                     Else
-                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.vor_altitude
+                        dgLatLonAlt.Item(1, 4).Value = nav1LLA.vor_altitude
                     End If
                 End If
                 If row = 62 Then 'TACAN 1
                     prepGrid2("TACAN", "Data")
                     dgLatLonAlt.Item(1, 0).Value = dgData.Item(1, 62).Value
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav1LLA.tacan_latitude, hemi_lat)
+                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.tacan_latitude, hemi_lat)
                     Else
-                        dgLatLonAlt.Item(1, 1).Value = nav1LLA.tacan_latitude
+                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.tacan_latitude
                     End If
                     If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                        dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav1LLA.tacan_longitude, hemi_lon)
+                        dgLatLonAlt.Item(1, 3).Value = convLatLonDecToNative(nav1LLA.tacan_longitude, hemi_lon)
                     Else
-                        dgLatLonAlt.Item(1, 2).Value = nav1LLA.tacan_longitude
+                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.tacan_longitude
                     End If
                     If LCase(cboAvionicsAlt.Text) = "metres" Then
-                        dgLatLonAlt.Item(1, 3).Value = FT_to_MTR(nav1LLA.tacan_altitude)
+                        dgLatLonAlt.Item(1, 4).Value = FT_to_MTR(nav1LLA.tacan_altitude)
                     Else
-                        dgLatLonAlt.Item(1, 3).Value = nav1LLA.tacan_altitude
+                        dgLatLonAlt.Item(1, 4).Value = nav1LLA.tacan_altitude
                     End If
 
                 End If
@@ -262,19 +262,19 @@ Partial Public Class frmMain
                 prepGrid2("VOR", "Data")
                 dgLatLonAlt.Item(1, 0).Value = dgData.Item(2, 18).Value
                 If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                    dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav2LLA.vor_latitude, hemi_lat)
+                    dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav2LLA.vor_latitude, hemi_lat)
                 Else
-                    dgLatLonAlt.Item(1, 1).Value = nav2LLA.vor_latitude
+                    dgLatLonAlt.Item(1, 2).Value = nav2LLA.vor_latitude
                 End If
                 If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                    dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav2LLA.vor_longitude, hemi_lon)
+                    dgLatLonAlt.Item(1, 3).Value = convLatLonDecToNative(nav2LLA.vor_longitude, hemi_lon)
                 Else
-                    dgLatLonAlt.Item(1, 2).Value = nav2LLA.vor_longitude
+                    dgLatLonAlt.Item(1, 3).Value = nav2LLA.vor_longitude
                 End If
                 If LCase(cboAvionicsAlt.Text) = "metres" Then
-                    dgLatLonAlt.Item(1, 3).Value = FT_to_MTR(nav2LLA.vor_altitude)
+                    dgLatLonAlt.Item(1, 4).Value = FT_to_MTR(nav2LLA.vor_altitude)
                 Else
-                    dgLatLonAlt.Item(1, 3).Value = nav2LLA.vor_altitude
+                    dgLatLonAlt.Item(1, 4).Value = nav2LLA.vor_altitude
                 End If
                 dgLatLonAlt.Height = 150
                 dgLatLonAlt.Visible = True
@@ -283,19 +283,19 @@ Partial Public Class frmMain
                 prepGrid2("TACAN", "Data")
                 dgLatLonAlt.Item(1, 0).Value = dgData.Item(2, 62).Value
                 If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                    dgLatLonAlt.Item(1, 1).Value = convLatLonDecToNative(nav2LLA.tacan_latitude, hemi_lat)
+                    dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav2LLA.tacan_latitude, hemi_lat)
                 Else
-                    dgLatLonAlt.Item(1, 1).Value = nav2LLA.tacan_latitude
+                    dgLatLonAlt.Item(1, 2).Value = nav2LLA.tacan_latitude
                 End If
                 If LCase(cboAvionicsLatLon.Text) = "deg-min" Then
-                    dgLatLonAlt.Item(1, 2).Value = convLatLonDecToNative(nav2LLA.tacan_longitude, hemi_lon)
+                    dgLatLonAlt.Item(1, 3).Value = convLatLonDecToNative(nav2LLA.tacan_longitude, hemi_lon)
                 Else
-                    dgLatLonAlt.Item(1, 2).Value = nav2LLA.tacan_longitude
+                    dgLatLonAlt.Item(1, 3).Value = nav2LLA.tacan_longitude
                 End If
                 If LCase(cboAvionicsAlt.Text) = "metres" Then
-                    dgLatLonAlt.Item(1, 3).Value = FT_to_MTR(nav2LLA.tacan_altitude)
+                    dgLatLonAlt.Item(1, 4).Value = FT_to_MTR(nav2LLA.tacan_altitude)
                 Else
-                    dgLatLonAlt.Item(1, 3).Value = nav2LLA.tacan_altitude
+                    dgLatLonAlt.Item(1, 4).Value = nav2LLA.tacan_altitude
                 End If
 
                 dgLatLonAlt.Height = 150

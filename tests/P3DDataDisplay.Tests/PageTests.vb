@@ -90,6 +90,13 @@ Public Class PageTests
                    ClickCell(main.dgData, 1, main.dgData.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Marker beacon (outer)").Index)
                    Assert.Equal("Marker Beacon", main.dgLatLonAlt.Columns(0).HeaderText)
                    Assert.Equal("Outer", Ui.Cell(main.dgLatLonAlt, "Name"))
+
+                   ClickCell(main.dgData, 1, main.dgData.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "NAV name").Index)
+                   Assert.Equal("VOR", main.dgLatLonAlt.Columns(0).HeaderText)
+                   Assert.Null(Ui.Cell(main.dgLatLonAlt, "Ident"))
+                   Assert.Equal(47.4354, CDbl(Ui.Cell(main.dgLatLonAlt, "Latitude")), 6)
+                   Assert.Equal(-122.3097, CDbl(Ui.Cell(main.dgLatLonAlt, "Longitude")), 6)
+                   Assert.Equal(32.918, CDbl(Ui.Cell(main.dgLatLonAlt, "Altitude")), 3)
                End Sub)
     End Sub
 
