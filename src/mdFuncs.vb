@@ -280,6 +280,7 @@ Module mdFuncs
         frmMain.grpSurfaces.Visible = False
         frmMain.grpAvionics.Visible = False
         frmMain.grpLights.Visible = False
+        frmMain.grpGlider.Visible = False
         ' grpBlank is the default panel left visible after every group is hidden. showNewPage
         ' shows it again for pages without an options group of their own.
         frmMain.grpBlank.Visible = True

@@ -19,6 +19,7 @@ Public Class PageTests
         main.btnAll.PerformClick()
         For Each page As String In main.cboPage.Items.Cast(Of String)().ToList()
             main.cboPage.SelectedItem = page
+            Assert.Equal(page = "Glider (Sailplane)", main.grpGlider.Visible)
             Dim group As GroupBox = main.pnlOptions.Controls.OfType(Of GroupBox)().First(Function(g) g.Visible)
             ShowPage(page, group.Controls.OfType(Of ComboBox)().ToArray())
             Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText <> ""), page)
