@@ -236,13 +236,13 @@ Public Class cMsgBox
         loadForm()
 
         If iDefault = 1 Then
-            cmdButton1.Focus()
+            cmdButton1.Select()
         End If
         If iDefault = 2 Then
-            cmdButton2.Focus()
+            cmdButton2.Select()
         End If
         If iDefault = 3 Then
-            cmdButton3.Focus()
+            cmdButton3.Select()
         End If
 
         DialogResult = DialogResult.Cancel

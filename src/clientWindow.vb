@@ -12,10 +12,10 @@ Class clientWindow
     Private Declare Auto Function FindWindowByCaption Lib "user32.dll" Alias "FindWindow" (ByVal zero As IntPtr, ByVal lpWindowName As String) As IntPtr
 
     Structure winRECT
-        Friend Left As Long
-        Friend Top As Long
-        Friend Right As Long
-        Friend Bottom As Long
+        Friend Left As Integer
+        Friend Top As Integer
+        Friend Right As Integer
+        Friend Bottom As Integer
     End Structure
     <DllImport("user32.dll", EntryPoint:="SetWindowPos")>
     Public Shared Function SetWindowPos(ByVal hWnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As IntPtr
@@ -59,8 +59,9 @@ Class clientWindow
             GetClientRect(myHand, rcClient)
             GetWindowRect(w, rcWindow)
             ' A point count of 2 makes MapWindowPoints treat the rectangle as its top-left and
-            ' bottom-right corners.
-            MapWindowPoints(w, 1, rcMap, 2)
+            ' bottom-right corners: the client rectangle, mapped to the screen (the desktop, 0).
+            rcMap = rcClient
+            MapWindowPoints(w, IntPtr.Zero, rcMap, 2)
 
             clientSize.Top = rcClient.Top
             clientSize.Left = rcClient.Left

@@ -31,8 +31,9 @@ Public Class frmError
             End If
         Next
 
-        ' The entry after the match holds the extra details when it begins with the same code.
-        strMsg = arrExceptions(x + 1).ToString
+        ' The entry after the match holds the extra details when it begins with the same code. No
+        ' match, or a match on the last entry, leaves no such entry.
+        strMsg = If(x + 1 < arrExceptions.Count, arrExceptions(x + 1).ToString, "")
 
         If Strings.Left(strMsg, lngLen) & "a" = errorMsg & "a" Then
             If Len(errorMsg) = 1 Then

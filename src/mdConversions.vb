@@ -99,11 +99,11 @@ Module mdConversions
     End Function
 
     Function RAD_to_KM(ByVal distance As Double)
-        Return ((10800 / PI) * distance) * KILOMETER_NM_MILE_FACTOR
+        Return ((10800 / PI) * distance) / KILOMETER_NM_MILE_FACTOR
     End Function
 
     Function KM_to_RAD(ByVal distance As Double)
-        Return (((PI / 10800) * distance)) / KILOMETER_NM_MILE_FACTOR
+        Return (((PI / 10800) * distance)) * KILOMETER_NM_MILE_FACTOR
     End Function
 
     Function MTR_to_RAD(ByVal distance As Double)
@@ -273,7 +273,7 @@ Module mdConversions
     End Function
 
     Function US_to_UKGal(ByVal data As Double)
-        Return (data * 1.20094)
+        Return (data * 0.83267)
     End Function
 
     Function LTR_to_USGal(ByVal data As Double)
@@ -329,7 +329,7 @@ Module mdConversions
     End Function
 
     Function Lbs_to_UKGal_AVGAS(ByVal weight As Double)
-        Return UK_to_USGal(weight) / AVGAS
+        Return US_to_UKGal(weight / AVGAS)
     End Function
 
     Function UKGal_to_Lbs_JETA(ByVal weight As Double)
@@ -337,7 +337,7 @@ Module mdConversions
     End Function
 
     Function Lbs_to_UKGal_JETA(ByVal weight As Double)
-        Return UK_to_USGal(weight) / JETA
+        Return US_to_UKGal(weight / JETA)
     End Function
 
     Function USGal_to_Lbs_FSGAS(ByVal weight As Double)
@@ -353,7 +353,7 @@ Module mdConversions
     End Function
 
     Function Lbs_to_UKGal_FSGAS(ByVal weight As Double)
-        Return UK_to_USGal(weight) / FSGAS
+        Return US_to_UKGal(weight / FSGAS)
     End Function
 
 
@@ -376,7 +376,7 @@ Module mdConversions
         work_area = seconds
         ' Whole hours are removed by repeated subtraction, so the loop runs once per hour of
         ' input.
-        Do While work_area > 3600
+        Do While work_area >= 3600
             calculated_Hour = (calculated_Hour + 1)
             work_area = (work_area - 3600)
         Loop
@@ -390,7 +390,7 @@ Module mdConversions
         End If
 
         calculated_Hour = 0
-        Do While work_area > 60
+        Do While work_area >= 60
             calculated_Hour = (calculated_Hour + 1)
             work_area = (work_area - 60)
             If calculated_Hour = 60 Then
@@ -425,7 +425,7 @@ Module mdConversions
 
             work_area = Val(fetch_Hour)
 
-            Do While work_area > 24
+            Do While work_area >= 24
 
                 calculated_Hour = (calculated_Hour + 1)
                 work_area = work_area - 24
@@ -546,11 +546,11 @@ Module mdConversions
         y_number = CInt(year)
 
         y_number = y_number Mod 100
-        c_number = CInt(year / 100)
+        c_number = CInt(year) \ 100
 
-        ' "/" here is floating division, and CInt rounds the whole sum before Mod 7. The resulting
-        ' index goes straight to NUM_to_DAYS.
-        zc = NUM_to_DAYS(CInt(CInt(d_number + (13 * (m_number + 1) / 5) + y_number + y_number / 4 + c_number / 4 + 5 * c_number) Mod 7))
+        ' "\" is whole-number division, as the formula takes each term rounded down. Its 0
+        ' (Saturday) to 6 (Friday) is moved on to NUM_to_DAYS's 1 (Sunday) to 7 (Saturday).
+        zc = NUM_to_DAYS((d_number + (13 * (m_number + 1)) \ 5 + y_number + y_number \ 4 + c_number \ 4 + 5 * c_number + 6) Mod 7 + 1)
 
     End Function
 

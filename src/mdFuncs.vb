@@ -399,6 +399,22 @@ Module mdFuncs
 
     End Sub
 
+    ''' <summary>
+    ''' Keeps one facilities grid row per facility above the new row, when a list brings more or
+    ''' fewer facilities than the rows built for the first one: rows are cloned from row 0, or
+    ''' taken off the end.
+    ''' </summary>
+    Friend Sub sizeFacGrid(ByVal count As Integer)
+
+        Do While frmMain.dgFacilities.Rows.Count <= count
+            frmMain.dgFacilities.Rows.Add(CType(frmMain.dgFacilities.Rows(0).Clone, DataGridViewRow))
+        Loop
+        Do While frmMain.dgFacilities.Rows.Count > count + 1
+            frmMain.dgFacilities.Rows.RemoveAt(count)
+        Loop
+
+    End Sub
+
     Friend Sub cleanGrid2()
 
         Try
@@ -1421,81 +1437,63 @@ Module mdFuncs
         Dim num_base2 As Double = 0
 
         adj_num = bcd
-        ' Every If in this run is tested in turn, with no Else. For a value above several
-        ' thresholds, the last matching If sets both num_base and num_base2.
+        ' The thresholds are tested from the highest down, and the first one below the value
+        ' sets both num_base and num_base2.
         If adj_num > 13823 Then
             num_base = 136
             num_base2 = adj_num - 13824
-        End If
-        If adj_num > 13567 Then
+        ElseIf adj_num > 13567 Then
             num_base = 135
             num_base2 = adj_num - 13568
-        End If
-        If adj_num > 13311 Then
+        ElseIf adj_num > 13311 Then
             num_base = 134
             num_base2 = adj_num - 13312
-        End If
-        If adj_num > 13055 Then
+        ElseIf adj_num > 13055 Then
             num_base = 133
             num_base2 = adj_num - 13056
-        End If
-        If adj_num > 12799 Then
+        ElseIf adj_num > 12799 Then
             num_base = 132
             num_base2 = adj_num - 12800
-        End If
-        If adj_num > 12543 Then
+        ElseIf adj_num > 12543 Then
             num_base = 131
             num_base2 = adj_num - 12544
-        End If
-        If adj_num > 12287 Then
+        ElseIf adj_num > 12287 Then
             num_base = 130
             num_base2 = adj_num - 12288
-        End If
-        If adj_num > 10495 Then
+        ElseIf adj_num > 10495 Then
             num_base = 129
             num_base2 = adj_num - 10496
-        End If
-        If adj_num > 10239 Then
+        ElseIf adj_num > 10239 Then
             num_base = 128
-            num_base2 = adj_num - 10230
-        End If
-        If adj_num > 9983 Then
+            num_base2 = adj_num - 10240
+        ElseIf adj_num > 9983 Then
             num_base = 127
             num_base2 = adj_num - 9984
-        End If
-        If adj_num > 9727 Then
+        ElseIf adj_num > 9727 Then
             num_base = 126
-            num_base2 = adj_num - 9729
-        End If
-        If adj_num > 9471 Then
+            num_base2 = adj_num - 9728
+        ElseIf adj_num > 9471 Then
             num_base = 125
             num_base2 = adj_num - 9472
-        End If
-        If adj_num > 9215 Then
+        ElseIf adj_num > 9215 Then
             num_base = 124
             num_base2 = adj_num - 9216
-        End If
-        If adj_num > 8959 Then
+        ElseIf adj_num > 8959 Then
             num_base = 123
             num_base2 = adj_num - 8960
-        End If
-        If adj_num > 8703 Then
+        ElseIf adj_num > 8703 Then
             num_base = 122
             num_base2 = adj_num - 8704
-        End If
-        If adj_num > 8447 Then
+        ElseIf adj_num > 8447 Then
             num_base = 121
             num_base2 = adj_num - 8448
-        End If
-        If adj_num > 8191 Then
+        ElseIf adj_num > 8191 Then
             num_base = 120
             num_base2 = adj_num - 8192
-        End If
-        If adj_num > 6399 Then
+        ElseIf adj_num > 6399 Then
             num_base = 119
             num_base2 = adj_num - 6400
-        End If
-        If adj_num > 6143 Then
+        ElseIf adj_num > 6143 Then
             num_base = 118
             num_base2 = adj_num - 6144
         End If
@@ -1610,9 +1608,9 @@ Module mdFuncs
         If num_base2 = 16 Then
             num_base2 = 10
         End If
-        ' Str puts a leading space before a non-negative number, so the returned text contains
-        ' spaces. Example: 118 and 25 give " 118. 25".
-        Return Str(num_base) & "." & Str(num_base2)
+        ' Str puts a leading space before the whole part, and the fraction keeps two digits.
+        ' Example: 118 and 5 give " 118.05".
+        Return Str(num_base) & "." & Format(num_base2, "00")
 
     End Function
 
@@ -1669,8 +1667,9 @@ Module mdFuncs
                 End If
             Loop
         End If
-        ' Str adds a leading space to each part, as in commCode.
-        Return Str(flg_num) & "." & Str(add_count2)
+        ' Str adds a leading space to the whole part, and the fraction keeps two digits, as in
+        ' commCode.
+        Return Str(flg_num) & "." & Format(add_count2, "00")
 
     End Function
 
@@ -1717,7 +1716,7 @@ Module mdFuncs
         If frmMsg.ShowDialog() = Windows.Forms.DialogResult.No Then Exit Sub
 
         ' disconnect from P3D
-        Call connectionControl()
+        If p3dConnected <> 0 Then Call connectionControl()
 
         ' launch Make Runways
         regDir = "HKEY_LOCAL_MACHINE\Software\Lockheed Martin\Prepar3D v" & iAppVersionMajor.ToString & "\"
@@ -2108,7 +2107,7 @@ Module mdFuncs
             frmMain.lstLights.Items.Clear()
             frmMain.lstRwy.Items.Add(Threshold1)
             frmMain.lstRwy.Items.Add(Threshold2)
-            frmMain.lstRwy.Items.Add("CLOSED" + currentLine)
+            frmMain.lstRwy.Items.Add("CLOSED")
         End If
         ' Applied after the closed check, so an empty ILS frequency still shows "None" in the ILS
         ' list even for a closed runway.

@@ -33,9 +33,6 @@ Module mdSimconnect
     '* CONNECT AND RECONNECT/REET TO P3DV4.EXE
     Friend Sub p3d_simconnect_OnRecvOpen(ByVal sender As SimConnect, ByVal data As SIMCONNECT_RECV_OPEN)
         Dim checkValue As String = Nothing
-        Dim newValue As String = Nothing
-        Dim dbStr As String = Nothing
-        Dim k As Integer = 0
 
         sAppName = data.szApplicationName.ToString
         iAppVersionMajor = data.dwApplicationVersionMajor
@@ -49,21 +46,10 @@ Module mdSimconnect
         If My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "\makerwys.exe") Then
             checkValue = Version.Parse(FileVersionInfo.GetVersionInfo("makerwys.exe").FileVersion).ToString
 
-            ' Keeps only the digit characters of the normalised version, so "5.13.1" becomes
-            ' "5131" and "5.12.9" becomes "5129".
-            Dim numLength As Integer = Len(checkValue)
-            For k = 1 To numLength
-                dbStr = Mid(checkValue, k, 1)
-                ' Under the default binary string comparison, only the characters 0 to 9 sort
-                ' strictly between "/" and ":".
-                If dbStr > "/" And dbStr < ":" Then
-                    newValue = newValue + CStr(dbStr)
-                End If
-            Next
-
-            ' Below the threshold the runway database is not loaded, and Update Database stays
-            ' disabled for this session.
-            If Val(newValue) < 5131 Then
+            ' Below 5.13.1 the runway database is not loaded, and Update Database stays disabled
+            ' for this session. Versions compare part by part, so 5.14 and 6.0 pass and 5.12.10
+            ' does not.
+            If Version.Parse(checkValue) < New Version(5, 13, 1) Then
                 checkValue = "Makerwys.exe detected but its version is incorrect." & vbNewLine
                 checkValue = checkValue & "Please download version 5.13 or above from fsuipc.com."
 
