@@ -1005,7 +1005,7 @@ Partial Module mdDataDefs
         ' Cabin pressure and signs (Cabin_Data)
         p3d_simconnect.AddToDataDefinition(P3Data.DEFINE_CABIN, "PRESSURIZATION CABIN ALTITUDE", "feet", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
         p3d_simconnect.AddToDataDefinition(P3Data.DEFINE_CABIN, "PRESSURIZATION CABIN ALTITUDE GOAL", "feet", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
-        p3d_simconnect.AddToDataDefinition(P3Data.DEFINE_CABIN, "PRESSURIZATION CABIN ALTITUDE RATE", "feet per minute", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
+        p3d_simconnect.AddToDataDefinition(P3Data.DEFINE_CABIN, "PRESSURIZATION CABIN ALTITUDE RATE", "feet per second", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
         p3d_simconnect.AddToDataDefinition(P3Data.DEFINE_CABIN, "CABIN NO SMOKING ALERT SWITCH", "bool", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
         p3d_simconnect.AddToDataDefinition(P3Data.DEFINE_CABIN, "PAYLOAD STATION COUNT", "number", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
         p3d_simconnect.AddToDataDefinition(P3Data.DEFINE_CABIN, "PRESSURIZATION DUMP SWITCH", "bool", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)

@@ -295,11 +295,11 @@ Partial Module mdReadData
                 If i = 18 Then
 
                     value = engine.engine1_manifold_press
-                    ' The air pressure selector's "mb" is checked first. The second branch is
-                    ' tested only when that selector is not "mb".
+                    ' The air pressure selector chooses "mb" or "mm/hg"; "in/hg" shows the value
+                    ' as read.
                     If frmMain.cboRecipAirpressure.Text = "mb" Then
                         value = HG_to_MB(value)
-                    ElseIf frmMain.cboRecipPressure.Text = "mm/hg" Then
+                    ElseIf frmMain.cboRecipAirpressure.Text = "mm/hg" Then
                         value = INHG_to_MMHG(value)
                     End If
                     frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")

@@ -114,12 +114,11 @@ Partial Module mdReadData
                     End If
                     If s = 18 Then
                         v = engine.engine4_manifold_press
-                        ' "mb" comes from the air pressure box and is tested first, so it wins
-                        ' over "mm/hg", which comes from the pressure box. With neither choice the
-                        ' value is shown unconverted.
+                        ' "mb" and "mm/hg" both come from the air pressure box. With neither
+                        ' choice the value is shown unconverted.
                         If frmMain.cboRecipAirpressure.Text = "mb" Then
                             v = HG_to_MB(v)
-                        ElseIf frmMain.cboRecipPressure.Text = "mm/hg" Then
+                        ElseIf frmMain.cboRecipAirpressure.Text = "mm/hg" Then
                             v = INHG_to_MMHG(v)
                         End If
                         frmMain.dgData.Item(4, s).Value = v.ToString("##0.00")

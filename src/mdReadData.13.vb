@@ -260,7 +260,7 @@ Partial Module mdReadData
                     row.Cells(0).Value = "Beta min"
                 End If
                 If index = 5 Then
-                    row.Cells(0).Value = "Beta min reserve"
+                    row.Cells(0).Value = "Beta min reverse"
                 End If
                 If index = 6 Then
                     row.Cells(0).Value = "De-ice switch"

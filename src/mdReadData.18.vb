@@ -158,7 +158,9 @@ Partial Module mdReadData
 				' example, 0.5 shows as "0.50" and 1234.567 shows as "1234.57".
 				If i = 0 Then
 					value = surfaces.aileron_average
-					value = Rad_to_Deg(value)
+					If frmMain.cboAngles.Text = "Degrees" Then
+						value = Rad_to_Deg(value)
+					End If
 					frmMain.dgData(1, i).Value = value.ToString("##0.00")
 				End If
 				

@@ -21,8 +21,8 @@ Partial Module mdReadData
         frmMain.dgData.ColumnHeadersVisible = True
 
         ' The page is blanked only when COM, NAV and TACAN are all unavailable; ADF and
-        ' transponder availability play no part in this test. Exiting here leaves pageLoad
-        ' unchanged, so rows built on an earlier pass stay in the grid.
+        ' transponder availability play no part in this test. Rows built on an earlier pass stay
+        ' in the grid, and pageLoad is cleared so that the page is built again when data returns.
         If avionics.com_available.ToString = "0" And avionics.nav_available.ToString = "0" And avionics.tacan_available.ToString = "0" Then
             ' Column 0 carries the message because every data column is hidden below.
             frmMain.dgData.Columns.Item(0).HeaderText = "No Data"
@@ -32,6 +32,7 @@ Partial Module mdReadData
             frmMain.dgData.Columns("clData3").Visible = False
             frmMain.dgData.Columns("clData4").Visible = False
             frmMain.grpAvionics.Visible = False
+            pageLoad = -1
 
             Exit Sub
         End If
@@ -41,9 +42,11 @@ Partial Module mdReadData
 
         ' Row labels are built once, the first time this page is shown after pageLoad held another
         ' value; later passes only rewrite the values. Setting pageLoad to 9 before the loop is
-        ' what stops rows being appended again on the next update.
+        ' what stops rows being appended again on the next update, and rows left from an earlier
+        ' build are cleared first.
         If pageLoad <> 9 Then
             pageLoad = 9
+            frmMain.dgData.Rows.Clear()
 
             frmMain.dgData.Columns("clData2").Visible = False
             frmMain.dgData.Columns("clData3").Visible = False
@@ -269,13 +272,13 @@ Partial Module mdReadData
                     frmMain.dgData.Item(1, i).Value = ((avionics.com_standby_freq / 1000000).ToString("###000.000"))
                 End If
                 If i = 16 Then
-                    ' NAV availability is shown but does not touch null_flag; rows 19 to 55 are
-                    ' gated on the NAV name at row 18 instead.
+                    ' NAV availability is shown but does not touch null_flag. It gates the NAV
+                    ' ident at row 17, and rows 19 to 55 are gated on the NAV name at row 18.
                     Data0 = avionics.nav_available
                     If Data0.ToString = "0" Then Data = "false" Else Data = "true"
                     frmMain.dgData.Item(1, i).Value = (Data)
                 End If
-                If i = 17 And null_flag = 0 Then
+                If i = 17 And avionics.nav_available <> 0 Then
                     frmMain.dgData.Item(1, i).Value = (avionics.nav_ident.ToString)
                 End If
                 If i = 18 Then
@@ -371,7 +374,6 @@ Partial Module mdReadData
                 End If
                 If i = 37 And null_flag = 0 Then
                     Data0 = avionics.nav_tofrom
-                    Data0 = avionics.hsi_tofrom
                     ' Values other than 0, 1 and 2 leave Data as the previous row set it.
                     If Data0.ToString = "0" Then Data = "off"
                     If Data0.ToString = "1" Then Data = "to"

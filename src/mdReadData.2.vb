@@ -117,6 +117,7 @@ Partial Module mdReadData
                 ' Cells are rewritten only when the airports or a choice changed, which avoids
                 ' redrawing on every call.
                 If bdataChanged = True Then
+                    sizeFacGrid(rgdata.length)
                     For i = 0 To rgdata.length - 1
                         frmMain.dgFacilities.Rows(i).Cells(0).Value = rgdata(i).icao.ToString
                         If frmMain.cboFacLatLon.Text = "Decimal" Then

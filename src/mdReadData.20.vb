@@ -163,14 +163,14 @@ Partial Module mdReadData
             'NAV Radio
 
             If iRowCnt = 16 Then
-                ' This row does not touch iSkipOther, so row 17 below still follows the COM
-                ' availability decided at row 9.
+                ' This row does not touch iSkipOther; NAV availability gates row 17 below by
+                ' itself.
                 nValue = avionics2.nav_available
                 If nValue.ToString() = "0" Then sValue = "false" Else sValue = "true"
                 frmMain.dgData.Item(2, iRowCnt).Value = sValue
             End If
 
-            If iRowCnt = 17 And iSkipOther = 0 Then
+            If iRowCnt = 17 And avionics2.nav_available <> 0 Then
                 frmMain.dgData.Item(2, iRowCnt).Value = avionics2.nav_ident.ToString()
             End If
 
@@ -286,7 +286,6 @@ Partial Module mdReadData
 
             If iRowCnt = 37 And iSkipOther = 0 Then
                 nValue = avionics2.nav_tofrom
-                nValue = avionics2.hsi_tofrom
                 If nValue.ToString() = "0" Then sValue = "off"
                 If nValue.ToString() = "1" Then sValue = "to"
                 If nValue.ToString() = "2" Then sValue = "from"

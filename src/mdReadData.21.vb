@@ -267,7 +267,7 @@ Partial Module mdReadData
 
             End If
             If i = 9 Then
-                cur_val = electrics.master_battery_switch
+                cur_val = electrics.battery_bus_switch
                 If cur_val.ToString = "0" Then
                     out_val = "off"
                 Else
@@ -277,7 +277,7 @@ Partial Module mdReadData
 
             End If
             If i = 10 Then
-                cur_val = electrics.battery_voltage
+                cur_val = electrics.battery_bus_volts
                 frmMain.dgData.Item(1, i).Value = cur_val.ToString("##0.00")
 
             End If
@@ -294,7 +294,7 @@ Partial Module mdReadData
 
             End If
             If i = 12 Then
-                cur_val = electrics.battery_bus_switch
+                cur_val = electrics.master_battery_switch
                 If cur_val.ToString = "0" Then
                     out_val = "off"
                 Else
@@ -304,7 +304,7 @@ Partial Module mdReadData
 
             End If
             If i = 13 Then
-                cur_val = electrics.battery_bus_volts
+                cur_val = electrics.battery_voltage
                 frmMain.dgData.Item(1, i).Value = cur_val.ToString("##0.00")
 
             End If

@@ -18,7 +18,8 @@ Partial Module mdReadData
 
         ' All three values at zero is read as "no data yet", so an aircraft genuinely at 0,0 with
         ' no next waypoint and no ground speed would also blank the page. The method returns here
-        ' before any row is touched, so the grid keeps whatever it held before.
+        ' before any row is touched, so the grid keeps whatever it held before; pageLoad is
+        ' cleared so that the page is set up again when data returns.
         If gps.next_lat = 0 And gps.next_lon = 0 And gps.groundspeed = 0 Then
             'No data
             frmMain.dgData.Columns("clData2").Visible = False
@@ -28,6 +29,7 @@ Partial Module mdReadData
             ' Hiding the GPS group is the visible signal for an empty sample. The value rows are
             ' left as they are.
             frmMain.grpGPS.Visible = False
+            pageLoad = -1
             Exit Sub
 
         Else
@@ -41,6 +43,7 @@ Partial Module mdReadData
             If pageLoad <> 14 Then
                 'Whole page has not yet been set up, so load dataGridView fields etc.
                 pageLoad = 14
+                frmMain.dgData.Rows.Clear()
                 ' Only the first data column is kept visible for this page. It is widened to hold
                 ' the labels.
                 frmMain.dgData.Columns("clData2").Visible = False
@@ -337,9 +340,9 @@ Partial Module mdReadData
                     If i = 18 Then
                         'WP vertical speed
                         Val = gps.vertical_speed
-                        ' Only "Feet" converts. Any other vertical-speed text shows
+                        ' Only "Feet per second" converts. Any other vertical-speed text shows
                         ' gps.vertical_speed as read.
-                        If frmMain.cboGPSvs.Text = "Feet" Then
+                        If frmMain.cboGPSvs.Text = "Feet per second" Then
                             Val = MTR_to_FT(Val)
                         End If
                         'Put the return value in the DGV
@@ -389,9 +392,8 @@ Partial Module mdReadData
                     If i = 24 Then
                         'WP next altitude
                         Val = gps.next_alt
-                        ' The next-waypoint altitude follows the vertical-speed unit box
-                        ' (cboGPSvs), not the altitude box (cboGPSalt).
-                        If frmMain.cboGPSvs.Text = "Feet" Then Val = MTR_to_FT(Val)
+                        ' The next-waypoint altitude follows the altitude box (cboGPSalt).
+                        If frmMain.cboGPSalt.Text = "Feet" Then Val = MTR_to_FT(Val)
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
                     End If
@@ -425,9 +427,9 @@ Partial Module mdReadData
                     If i = 28 Then
                         'WP prev. altitude
                         Val = gps.prev_alt
-                        ' The previous-waypoint altitude also follows cboGPSvs, matching the
+                        ' The previous-waypoint altitude also follows cboGPSalt, matching the
                         ' next-waypoint altitude row.
-                        If frmMain.cboGPSvs.Text = "Feet" Then Val = MTR_to_FT(Val)
+                        If frmMain.cboGPSalt.Text = "Feet" Then Val = MTR_to_FT(Val)
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
                     End If
@@ -509,7 +511,8 @@ Partial Module mdReadData
                     If i = 37 Then
                         'Approach mode
                         Val = gps.approach_mode
-                        ' Only the codes 0 to 3 set a text for this row.
+                        ' Only the codes 0 to 3 set a text for this row; any other leaves it blank.
+                        aValString = Nothing
                         If Val = 0 Then aValString = "none"
                         If Val = 1 Then aValString = "transition"
                         If Val = 2 Then aValString = "final"
@@ -520,7 +523,8 @@ Partial Module mdReadData
 
                     If i = 38 Then
                         'Approach WP type
-                        Val = gps.approach_type
+                        Val = gps.approach_wp_type
+                        aValString = Nothing
                         'Make some guesses as to the coding
                         If Val = 0 Then aValString = "none"
                         If Val = 1 Then aValString = "fix"
@@ -553,6 +557,7 @@ Partial Module mdReadData
                     If i = 40 Then
                         'Approach segment
                         Val = gps.approach_segment
+                        aValString = Nothing
                         'Make some guesses as to the coding
                         If Val = 0 Then aValString = "line"
                         If Val = 1 Then aValString = "arc clockwise"
@@ -632,14 +637,14 @@ Partial Module mdReadData
 
                     If i = 47 Then
                         'Approach WP index
-                        Val = gps.wp_index
+                        Val = gps.approach_wp_index
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
                     End If
 
                     If i = 48 Then
                         'Approach WP count
-                        Val = gps.wp_count
+                        Val = gps.approach_count
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
                     End If

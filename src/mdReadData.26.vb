@@ -27,8 +27,10 @@ Partial Module mdReadData
             frmMain.dgData.Columns(3).HeaderText = ""
             frmMain.dgData.Columns(4).HeaderText = ""
             ' Exit before any value is written, so a non-helicopter engine leaves only the "No
-            ' Data" header showing.
+            ' Data" header showing. pageLoad is cleared so that a helicopter engine builds the page
+            ' again.
             frmMain.grpHeli.Visible = False
+            pageLoad = -1
             Exit Sub
         End If
 
@@ -36,11 +38,13 @@ Partial Module mdReadData
         frmMain.grpBlank.Visible = False
         frmMain.grpHeli.Visible = True
         ' pageLoad is set to 10 before the rows are built, so later calls only refresh the values.
-        ' Any other value rebuilds the headers and appends another set of name rows.
+        ' Any other value rebuilds the headers and the name rows, in place of any left before.
         If pageLoad <> 10 Then 'If not equal to 10, re-draw the page 
             pageLoad = 10
+            frmMain.dgData.Rows.Clear()
             ' Only the System and Data columns stay visible on this page.
             frmMain.dgData.Columns("clSource").Width = 250
+            frmMain.dgData.Columns("clData1").Visible = True
             frmMain.dgData.Columns("clData2").Visible = False
             frmMain.dgData.Columns("clData3").Visible = False
             frmMain.dgData.Columns("clData4").Visible = False

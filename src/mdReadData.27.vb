@@ -91,7 +91,7 @@ Partial Module mdReadData
 
                     value = cabin.cabAltRate
 
-                    If frmMain.cboCabinAltitude.Text = "Metres" Then
+                    If frmMain.cboCabinRate.Text = "Metres per second" Then
 
                         value = FT_to_MTR(value)
 
@@ -118,14 +118,13 @@ Partial Module mdReadData
                 If i = 4 Then
 
                     ' The exit count comes from the module-level numOfExits, not from the cabin
-                    ' structure. With zero or fewer exits the cell is greyed and only its error
-                    ' text is set, so the value text is left as it was.
+                    ' structure. With zero or fewer exits the cell is greyed and shows 0.
                     If numOfExits > 0 Then
                         frmMain.dgData.Rows.Item(i).Cells(1).Style.BackColor = Color.PaleGreen
                         frmMain.dgData(1, i).Value = numOfExits.ToString
                     Else
                         frmMain.dgData.Rows.Item(i).Cells(1).Style.BackColor = Color.WhiteSmoke
-                        frmMain.dgData(1, i).ErrorText = "0"
+                        frmMain.dgData(1, i).Value = "0"
                     End If
 
                 End If
@@ -301,9 +300,9 @@ Partial Module mdReadData
                 If i = 2 Then
 
                     value = amd.vs0
-                    ' Any speed unit other than "MPH" or "Knots" leaves the raw value unconverted.
-                    ' The same rule applies to every speed row below.
-                    If frmMain.cboAMSpeed.Text = "MPH" Then
+                    ' Any speed unit other than "Miles per Hour" or "Knots" leaves the raw value
+                    ' unconverted. The same rule applies to every speed row below.
+                    If frmMain.cboAMSpeed.Text = "Miles per Hour" Then
                         value = FPS_to_MPH(value)
                     End If
                     If frmMain.cboAMSpeed.Text = "Knots" Then
@@ -317,7 +316,7 @@ Partial Module mdReadData
                 If i = 3 Then
 
                     value = amd.vs1
-                    If frmMain.cboAMSpeed.Text = "MPH" Then
+                    If frmMain.cboAMSpeed.Text = "Miles per Hour" Then
                         value = FPS_to_MPH(value)
                     End If
                     If frmMain.cboAMSpeed.Text = "Knots" Then
@@ -331,7 +330,7 @@ Partial Module mdReadData
                 If i = 4 Then
 
                     value = amd.vc
-                    If frmMain.cboAMSpeed.Text = "MPH" Then
+                    If frmMain.cboAMSpeed.Text = "Miles per Hour" Then
                         value = FPS_to_MPH(value)
                     End If
                     If frmMain.cboAMSpeed.Text = "Knots" Then
@@ -357,7 +356,7 @@ Partial Module mdReadData
                 If i = 6 Then
 
                     value = amd.cruiseSpeed
-                    If frmMain.cboAMSpeed.Text = "MPH" Then
+                    If frmMain.cboAMSpeed.Text = "Miles per Hour" Then
                         value = FPS_to_MPH(value)
                     End If
                     If frmMain.cboAMSpeed.Text = "Knots" Then
@@ -408,7 +407,7 @@ Partial Module mdReadData
                 If i = 11 Then
 
                     value = amd.minDrag
-                    If frmMain.cboAMSpeed.Text = "MPH" Then
+                    If frmMain.cboAMSpeed.Text = "Miles per Hour" Then
                         value = FPS_to_MPH(value)
                     End If
                     If frmMain.cboAMSpeed.Text = "Knots" Then
@@ -465,7 +464,7 @@ Partial Module mdReadData
 
                     value = amd.wingARea
                     If frmMain.cboAMArea.Text = "Square metres" Then
-                        value = FT_to_MTR(value)
+                        value = FT_to_MTR(FT_to_MTR(value))
                     End If
 
                     frmMain.dgData(1, i).Value = value.ToString("##0.00")
@@ -475,7 +474,7 @@ Partial Module mdReadData
                 If i = 17 Then
 
                     value = amd.wingSpan
-                    If frmMain.cboAMArea.Text = "Metres" Then
+                    If frmMain.cboAMArea.Text = "Square metres" Then
                         value = FT_to_MTR(value)
                     End If
 

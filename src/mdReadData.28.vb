@@ -35,7 +35,7 @@ Partial Module mdReadData
         addLine = fileread.readLine(simObjectFolder, 0)
 
         While addLine IsNot Nothing
-            Trim(addLine)
+            addLine = Trim(addLine)
             ' The marker line itself is never parsed as an exit. Entries start on the line after
             ' it, and the While is left as soon as numOfExits lines have been taken.
             If readExits = 1 Then
@@ -77,7 +77,7 @@ Partial Module mdReadData
                         End If
                         exitTypes(exitTypes.Length - 1) = addLine
                     End If
-                    addLine = fileread.readLine(simObjectFolder, 0)
+                    addLine = Trim(fileread.readLine(simObjectFolder, 0))
                 Next
                 Exit While
             End If

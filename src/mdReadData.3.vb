@@ -56,8 +56,8 @@ Partial Module mdReadData
             ' *** add grid rows for facilities data ***
 
             For ctr = 0 To rgdata.length - 1
-                ' Adds length - 1 copies of row 0, giving one row per entry. For example, 5
-                ' entries add 4 clones.
+                ' Adds length copies of row 0, the grid's new row, giving one row per entry. For
+                ' example, 5 entries add 5 clones.
                 Dim row As DataGridViewRow = frmMain.dgFacilities.Rows(0).Clone
                 frmMain.dgFacilities.Rows.Add(row)
             Next
@@ -117,6 +117,7 @@ Partial Module mdReadData
 
             'PROCEED WITH DATA TRANSFER
             If headerchanged = True Then
+                sizeFacGrid(rgdata.length)
                 For ctr = 0 To rgdata.length - 1
 
                     'LOAD FIXED ARRAY ELEMENTS TO DATA GRID

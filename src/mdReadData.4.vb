@@ -35,7 +35,7 @@ Partial Module mdReadData
             frmMain.dgFacilities.Columns(6).Visible = False
             ' Fill in empty rows.
             For i = 0 To rgdata.length - 1
-                ' The grid keeps row 0, so cloning it length - 1 times gives one row per beacon.
+                ' Row 0 is the grid's new row, so cloning it length times gives one row per beacon.
                 Dim newrowfac As DataGridViewRow = frmMain.dgFacilities.Rows(0).Clone
                 frmMain.dgFacilities.Rows.Add(newrowfac)
             Next
@@ -89,6 +89,7 @@ Partial Module mdReadData
             End If
 
             If rowChange = True Then
+                sizeFacGrid(rgdata.length)
                 For i = 0 To rgdata.length - 1
                     frmMain.dgFacilities.Rows(i).Cells(0).Value = rgdata(i).icao.ToString
                     If frmMain.cboFacLatLon.Text = "Decimal" Then

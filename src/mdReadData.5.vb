@@ -36,10 +36,10 @@ Partial Module mdReadData
                 .pnlAirportDetails.Visible = False
 
                 '  If the grid has already been loaded once it will have more than one row.
-                '  If so, clean rows 1 to end and NDB and COMM lstboxes.
+                '  If so, clean rows 1 to end and VOR and COMM lstboxes.
                 If .dgFacilities.Rows.Count > 1 Then
                     Call cleanFacGrid()
-                    .lstNDB.Items.Clear()
+                    .lstVOR.Items.Clear()
                     .lstComp.Items.Clear()
                 End If
 
@@ -126,6 +126,7 @@ Partial Module mdReadData
 
                 '  Populate grid using Latitude/Longitude, Altitude/Meters etc
                 If solve = True Then
+                    sizeFacGrid(rgdata.length)
                     For I = 0 To rgdata.length - 1
 
                         .dgFacilities.Rows(I).Cells(0).Value = rgdata(I).icao.ToString

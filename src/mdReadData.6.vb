@@ -96,6 +96,7 @@ Partial Module mdReadData
             ' When nothing changed, the cells keep their earlier values, including altitude,
             ' magvar and channel for the same ICAO.
             If lstchanged = True Then
+                sizeFacGrid(rgdata.length)
                 For n = 0 To CInt(rgdata.length - 1)
                     frmMain.dgFacilities.Rows(n).Cells(0).Value = rgdata(n).icao.ToString
                     If frmMain.cboFacLatLon.Text = "Decimal" Then

@@ -22,9 +22,9 @@ Partial Module mdReadData
         no_cats = carrier.no_catapults
 
         Select Case no_cats
-            ' With no catapults, the data columns and the carrier group are hidden and the method
-            ' returns before pageLoad is set. No rows are built and no values are written until a
-            ' sample with catapults arrives.
+            ' With no catapults, the data columns and the carrier group are hidden and pageLoad is
+            ' cleared. No values are written until a sample with catapults arrives, which builds
+            ' the rows again.
             Case Is = 0
                 frmMain.dgData.Columns("clData1").Visible = False
                 frmMain.dgData.Columns("clData2").Visible = False
@@ -34,6 +34,7 @@ Partial Module mdReadData
                 frmMain.dgData.Columns(0).HeaderText = "No Data"
 
                 frmMain.grpCarrier.Visible = False
+                pageLoad = -1
 
                 Exit Sub
             Case Else
@@ -43,12 +44,12 @@ Partial Module mdReadData
         End Select
         'After the first time through there are no more rows to add and told to leave
         'this should also save some time
-        If mdGlobalVars.pageLoad <> 21 Then
-            ' Setting pageLoad here makes every later call skip this block, so the row layout
-            ' stays fixed to the catapult count seen on this first pass. A later change in
-            ' carrier.no_catapults changes which values are written below but adds or removes no
-            ' rows.
+        If mdGlobalVars.pageLoad <> 21 Or tail <> 32 + 6 * Math.Min(no_cats, 4) Then
+            ' Setting pageLoad here makes later calls skip this block while the catapult count
+            ' keeps the layout built here. A count that changes the layout builds the rows again,
+            ' in place of the old ones.
             pageLoad = 21
+            frmMain.dgData.Rows.Clear()
             ' The seven tail rows follow the last catapult block, from row 32 + 6 x catapults
             ' (four blocks for any count above 3); tail keeps that row for the later calls.
             tail = 32 + 6 * Math.Min(no_cats, 4)
@@ -616,8 +617,9 @@ Partial Module mdReadData
             frmMain.cboCarrierRelSpeed.BackColor = Color.White
             frmMain.cboCarrierRelSpeed.ForeColor = Color.MediumBlue
 
-            ' The loop starts at 1, so the "Number of catapults" row gets no value here. i is used
+            ' The "Number of catapults" row is written first; the loop starts at 1 and uses i
             ' directly as the grid row index.
+            frmMain.dgData.Item(1, 0).Value = no_cats.ToString
             For i = 1 To mdGlobalVars.nCarrierItems - 1
 
                 If i = 1 Then

@@ -45,10 +45,10 @@ Partial Module mdReadData
                 frmMain.grpBlank.Visible = False
 
                 'Turboprop needs one more fuel item row
-                If eng_type = 5 Then
-                    ' This runs on every call, not only when the grid is built, so nFuelItems
-                    ' grows by one each refresh while eng_type is 5.
-                    nFuelItems = nFuelItems + 1
+                If pageLoad <> 2 Then
+                    ' Counted once, as the rows are built, from the 39 rows of the other types.
+                    nFuelItems = 39
+                    If eng_type = 5 Then nFuelItems = nFuelItems + 1
                 End If
 
                 ' Building rows is guarded so that repeated samples do not append duplicate
@@ -311,20 +311,19 @@ Partial Module mdReadData
                         FuelWeight = 6.7
                     End If
 
-                    ' dum is the factor applied to raw tank values. Examples: UK Gallons with
-                    ' JetA gives 6.7 * 1.182 = 7.9194, so a level of 100 shows as 791.94.
-                    ' Pounds gives 1, so raw values show unchanged. Any other text falls to
-                    ' the last branch, which uses FuelWeight itself.
+                    ' dum is the factor applied to raw tank values, which are US gallons.
+                    ' Examples: Pounds with JetA gives 6.7, so a level of 100 shows as 670.00;
+                    ' UK Gallons gives 0.83267. Any other text (US Gallons) falls to the last
+                    ' branch and shows raw values unchanged.
                     If frmMain.cboFuelQty.Text = "UK Gallons" Then
-                        dum = FuelWeight * 1.182
+                        dum = US_to_UKGal(1)
                     ElseIf frmMain.cboFuelQty.Text = "Pounds" Then
-                        dum = 1
-                    ElseIf frmMain.cboFuelQty.Text = "Kilograms" Then
-                        ' Depends on the module value kilo. Kilograms uses the UK gallon
-                        ' factor 1.182 before dividing.
-                        dum = (FuelWeight * 1.182) / kilo
-                    Else
                         dum = FuelWeight
+                    ElseIf frmMain.cboFuelQty.Text = "Kilograms" Then
+                        ' Depends on the module value kilo, the pounds in a kilogram.
+                        dum = FuelWeight / kilo
+                    Else
+                        dum = 1
                     End If
 
                     ' One pass over every grid row, including the selector rows appended after
@@ -544,22 +543,21 @@ Partial Module mdReadData
                                 End If
                                 frmMain.dgData(1, i).Value = fuel.fuel_press_eng1.ToString("#0.00")
                             Else
-                                ' The converted value goes through k, which is declared
-                                ' Integer.
+                                ' The converted value goes through the Double xx.
                                 If noEngines > 3 Then
-                                    k = PSI_to_PSF(fuel.fuel_press_eng4)
-                                    frmMain.dgData(4, i).Value = k.ToString("#0.00")
+                                    xx = PSI_to_PSF(fuel.fuel_press_eng4)
+                                    frmMain.dgData(4, i).Value = xx.ToString("#0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    k = PSI_to_PSF(fuel.fuel_press_eng3)
-                                    frmMain.dgData(3, i).Value = k.ToString("#0.00")
+                                    xx = PSI_to_PSF(fuel.fuel_press_eng3)
+                                    frmMain.dgData(3, i).Value = xx.ToString("#0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    k = PSI_to_PSF(fuel.fuel_press_eng2)
-                                    frmMain.dgData(2, i).Value = k.ToString("#0.00")
+                                    xx = PSI_to_PSF(fuel.fuel_press_eng2)
+                                    frmMain.dgData(2, i).Value = xx.ToString("#0.00")
                                 End If
-                                k = PSI_to_PSF(fuel.fuel_press_eng1)
-                                frmMain.dgData(1, i).Value = k.ToString("#0.00")
+                                xx = PSI_to_PSF(fuel.fuel_press_eng1)
+                                frmMain.dgData(1, i).Value = xx.ToString("#0.00")
 
                             End If
                         End If
@@ -702,21 +700,21 @@ Partial Module mdReadData
                                 frmMain.dgData(1, i).Value = fuel.oil_pressure_eng1.ToString("#0.00")
                             Else
                                 ' As with fuel pressure, the converted value passes through
-                                ' the Integer k before formatting.
+                                ' the Double xx before formatting.
                                 If noEngines > 3 Then
-                                    k = PSF_to_PSI(fuel.oil_pressure_eng4)
-                                    frmMain.dgData(4, i).Value = k.ToString("#0.00")
+                                    xx = PSF_to_PSI(fuel.oil_pressure_eng4)
+                                    frmMain.dgData(4, i).Value = xx.ToString("#0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    k = PSF_to_PSI(fuel.oil_pressure_eng3)
-                                    frmMain.dgData(3, i).Value = k.ToString("#0.00")
+                                    xx = PSF_to_PSI(fuel.oil_pressure_eng3)
+                                    frmMain.dgData(3, i).Value = xx.ToString("#0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    k = PSF_to_PSI(fuel.oil_pressure_eng2)
-                                    frmMain.dgData(2, i).Value = k.ToString("#0.00")
+                                    xx = PSF_to_PSI(fuel.oil_pressure_eng2)
+                                    frmMain.dgData(2, i).Value = xx.ToString("#0.00")
                                 End If
-                                k = PSF_to_PSI(fuel.oil_pressure_eng1)
-                                frmMain.dgData(1, i).Value = k.ToString("#0.00")
+                                xx = PSF_to_PSI(fuel.oil_pressure_eng1)
+                                frmMain.dgData(1, i).Value = xx.ToString("#0.00")
                             End If
                         End If
 
@@ -736,19 +734,19 @@ Partial Module mdReadData
                                 frmMain.dgData(1, i).Value = fuel.oil_temp_eng1.ToString("##0.00")
                             Else
                                 If noEngines > 3 Then
-                                    k = C_to_F(fuel.oil_temp_eng4)
-                                    frmMain.dgData(4, i).Value = k.ToString("##0.00")
+                                    xx = C_to_F(fuel.oil_temp_eng4)
+                                    frmMain.dgData(4, i).Value = xx.ToString("##0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    k = C_to_F(fuel.oil_temp_eng3)
-                                    frmMain.dgData(3, i).Value = k.ToString("##0.00")
+                                    xx = C_to_F(fuel.oil_temp_eng3)
+                                    frmMain.dgData(3, i).Value = xx.ToString("##0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    k = C_to_F(fuel.oil_temp_eng2)
-                                    frmMain.dgData(2, i).Value = k.ToString("##0.00")
+                                    xx = C_to_F(fuel.oil_temp_eng2)
+                                    frmMain.dgData(2, i).Value = xx.ToString("##0.00")
                                 End If
-                                k = C_to_F(fuel.oil_temp_eng1)
-                                frmMain.dgData(1, i).Value = k.ToString("##0.00")
+                                xx = C_to_F(fuel.oil_temp_eng1)
+                                frmMain.dgData(1, i).Value = xx.ToString("##0.00")
                             End If
                         End If
 
@@ -767,10 +765,10 @@ Partial Module mdReadData
 
                         'Only if tank selectors
                         If fuel.numTankSelectors > 0 Then
-                            ' Rows i = 39 to 42 are reached only when nFuelItems +
-                            ' numTankSelectors - 1 is at least that index. Each list is
-                            ' written to row i + 1, one row below the row being visited.
-                            If i = 39 Then
+                            ' Rows i = nFuelItems to nFuelItems + 3 are reached only when
+                            ' nFuelItems + numTankSelectors - 1 is at least that index. Each list
+                            ' is written to row i + 1, the selector's row below the header.
+                            If i = nFuelItems Then
                                 ' An empty mask array leaves the cell with whatever it held
                                 ' before.
                                 If selector1Mask.Length > 0 Then
@@ -787,7 +785,7 @@ Partial Module mdReadData
                                     frmMain.dgData(1, i + 1).Value = dummy
                                 End If
                             End If
-                            If i = 40 Then
+                            If i = nFuelItems + 1 Then
                                 If selector2Mask.Length > 0 Then
                                     dummy = Nothing
                                     For k = 0 To selector2Mask.Length - 1
@@ -800,7 +798,7 @@ Partial Module mdReadData
                                 End If
                             End If
 
-                            If i = 41 Then
+                            If i = nFuelItems + 2 Then
                                 If selector3Mask.Length > 0 Then
                                     dummy = Nothing
                                     For k = 0 To selector3Mask.Length - 1
@@ -812,7 +810,7 @@ Partial Module mdReadData
                                     frmMain.dgData(1, i + 1).Value = dummy
                                 End If
                             End If
-                            If i = 42 Then
+                            If i = nFuelItems + 3 Then
                                 If selector4Mask.Length > 0 Then
                                     dummy = Nothing
                                     For k = 0 To selector4Mask.Length - 1

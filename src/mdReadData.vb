@@ -86,7 +86,7 @@ Partial Module mdReadData
 
         If frmMain.dgTraffic.Visible = False Then frmMain.dgTraffic.Visible = True
         ' The array is too short to hold one record, so the table is left as it is.
-        If arrTraffic.Length < 10 Then
+        If arrTraffic.Length < 11 Then
             'No data, so just display a blank table
             frmMain.lblNoData.Visible = True
             GoTo ExitProc

@@ -115,7 +115,7 @@ Public Class PageTests
                    ShowPage("Carrier Operations")
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Tailhook handle") = "extended"))
                    Assert.Equal({"25", "yes", "50", "on", "no", "30"}, {"Cable caught by tail hook (pct)", "Holdback bar installed", "Launchbar position  (pct)", "Launchbar switch", "Launchbar held extended", "Surface relative ground speed"}.Select(Function(l) Ui.Cell(main.dgData, l)))
-                   Assert.Null(Ui.Cell(main.dgData, "Number of catapults"))
+                   Assert.Equal("2", Ui.Cell(main.dgData, "Number of catapults"))
                End Sub)
     End Sub
 
