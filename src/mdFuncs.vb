@@ -1497,115 +1497,80 @@ Module mdFuncs
             num_base = 118
             num_base2 = adj_num - 6144
         End If
-        ' Each pair below maps a value to the number its two hex digits spell. Example: 37 is 0x25
-        ' and becomes 25, and 151 is 0x97 and becomes 97. Any value not listed passes through
-        ' unchanged.
+        ' Each pair below maps a value to the number its two hex digits spell, once. Example: 37
+        ' is 0x25 and becomes 25, and 151 is 0x97 and becomes 97. Any value not listed passes
+        ' through unchanged.
         If num_base2 = 151 Then
             num_base2 = 97
-        End If
-        If num_base2 = 149 Then
+        ElseIf num_base2 = 149 Then
             num_base2 = 95
-        End If
-        If num_base2 = 146 Then
+        ElseIf num_base2 = 146 Then
             num_base2 = 92
-        End If
-        If num_base2 = 144 Then
+        ElseIf num_base2 = 144 Then
             num_base2 = 90
-        End If
-        If num_base2 = 135 Then
+        ElseIf num_base2 = 135 Then
             num_base2 = 87
-        End If
-        If num_base2 = 133 Then
+        ElseIf num_base2 = 133 Then
             num_base2 = 85
-        End If
-        If num_base2 = 130 Then
+        ElseIf num_base2 = 130 Then
             num_base2 = 82
-        End If
-        If num_base2 = 128 Then
+        ElseIf num_base2 = 128 Then
             num_base2 = 80
-        End If
-        If num_base2 = 119 Then
+        ElseIf num_base2 = 119 Then
             num_base2 = 77
-        End If
-        If num_base2 = 117 Then
+        ElseIf num_base2 = 117 Then
             num_base2 = 75
-        End If
-        If num_base2 = 114 Then
+        ElseIf num_base2 = 114 Then
             num_base2 = 72
-        End If
-        If num_base2 = 112 Then
+        ElseIf num_base2 = 112 Then
             num_base2 = 70
-        End If
-        If num_base2 = 103 Then
+        ElseIf num_base2 = 103 Then
             num_base2 = 67
-        End If
-        If num_base2 = 101 Then
+        ElseIf num_base2 = 101 Then
             num_base2 = 65
-        End If
-        If num_base2 = 98 Then
+        ElseIf num_base2 = 98 Then
             num_base2 = 62
-        End If
-        If num_base2 = 96 Then
+        ElseIf num_base2 = 96 Then
             num_base2 = 60
-        End If
-        If num_base2 = 87 Then
+        ElseIf num_base2 = 87 Then
             num_base2 = 57
-        End If
-        If num_base2 = 85 Then
+        ElseIf num_base2 = 85 Then
             num_base2 = 55
-        End If
-        If num_base2 = 82 Then
+        ElseIf num_base2 = 82 Then
             num_base2 = 52
-        End If
-        If num_base2 = 80 Then
+        ElseIf num_base2 = 80 Then
             num_base2 = 50
-        End If
-        If num_base2 = 71 Then
+        ElseIf num_base2 = 71 Then
             num_base2 = 47
-        End If
-        If num_base2 = 69 Then
+        ElseIf num_base2 = 69 Then
             num_base2 = 45
-        End If
-        If num_base2 = 66 Then
+        ElseIf num_base2 = 66 Then
             num_base2 = 42
-        End If
-        If num_base2 = 64 Then
+        ElseIf num_base2 = 64 Then
             num_base2 = 40
-        End If
-        If num_base2 = 55 Then
+        ElseIf num_base2 = 55 Then
             num_base2 = 37
-        End If
-        If num_base2 = 53 Then
+        ElseIf num_base2 = 53 Then
             num_base2 = 35
-        End If
-        If num_base2 = 50 Then
+        ElseIf num_base2 = 50 Then
             num_base2 = 32
-        End If
-        If num_base2 = 48 Then
+        ElseIf num_base2 = 48 Then
             num_base2 = 30
-        End If
-        If num_base2 = 39 Then
+        ElseIf num_base2 = 39 Then
             num_base2 = 27
-        End If
-        If num_base2 = 37 Then
+        ElseIf num_base2 = 37 Then
             num_base2 = 25
-        End If
-        If num_base2 = 34 Then
+        ElseIf num_base2 = 34 Then
             num_base2 = 22
-        End If
-        If num_base2 = 32 Then
+        ElseIf num_base2 = 32 Then
             num_base2 = 20
-        End If
-        If num_base2 = 23 Then
+        ElseIf num_base2 = 23 Then
             num_base2 = 17
-        End If
-        If num_base2 = 21 Then
+        ElseIf num_base2 = 21 Then
             num_base2 = 15
-        End If
-        If num_base2 = 18 Then
+        ElseIf num_base2 = 18 Then
             num_base2 = 12
-        End If
-        If num_base2 = 16 Then
+        ElseIf num_base2 = 16 Then
             num_base2 = 10
         End If
         ' Str puts a leading space before the whole part, and the fraction keeps two digits.

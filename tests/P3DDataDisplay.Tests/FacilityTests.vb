@@ -32,6 +32,24 @@ Public Class FacilityTests
     End Sub
 
     <Fact>
+    Public Sub FacilityListKeepsARowForEachFacilityAndShowsAgainAfterAnotherType()
+        Ui.Run(Sub()
+                   Dim stateFile As String = Ui.Connect(Ui.NewMain())
+                   Dim main As P3DDataDisplay.frmMain = ShowFacilities("VOR", "Feet")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgFacilities, "SVB", 3) = "20"))
+                   Ui.SetValue(stateFile, "VOR", "SVD", "47.4500,-122.3000,100,15.5,117900")
+                   Ui.SetValue(stateFile, "VOR", "SVE", "47.4600,-122.2900,120,15.5,117950")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgFacilities, "SVE", 3) = "120"))
+                   Assert.Equal(6, main.dgFacilities.Rows.Count)
+
+                   main.cboFacilities.SelectedItem = "NDB"
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgFacilities, "SA", 3) = "300"))
+                   main.cboFacilities.SelectedItem = "VOR"
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgFacilities, "SVA", 3) = "350"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AirportAndRunwayDetailsComeFromRunwaysXml()
         Ui.Run(Sub()
                    Dim folder As String = Ui.NewMain()
@@ -54,6 +72,21 @@ Public Class FacilityTests
 
                    main.lstICAO.SelectedItem = "KBFI"
                    Assert.Equal({"14R", "32L"}, main.cboFacRwy.Items.Cast(Of String)().ToArray())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MakeRunwaysOlderThanItsVersionIsRefused()
+        Ui.Run(Sub()
+                   Dim folder As String = Ui.NewMain()
+                   AddTools(folder)
+                   ' The run-time library's own file version, 4.6.57.0, stands in for an old tool.
+                   File.Copy(GetType(Object).Assembly.Location, Path.Combine(folder, "makerwys.exe"), True)
+                   Dim messages As List(Of String) = Ui.AnswerMessages()
+                   Ui.Connect(folder)
+                   Assert.True(Ui.WaitFor(Function() messages.Count = 1))
+                   Assert.StartsWith("Makerwys.exe detected but its version is incorrect.", messages(0))
+                   Assert.False(Ui.Main().btnDatabase.Enabled)
                End Sub)
     End Sub
 

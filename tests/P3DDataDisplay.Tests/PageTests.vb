@@ -55,6 +55,71 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub EachRowConvertsWithItsOwnUnitBox()
+        Ui.Run(Sub()
+                   Dim stateFile As String = Ui.Connect(Ui.NewMain())
+                   For Each value As String() In {({"AILERON AVERAGE DEFLECTION", "0.1"}), ({"PRESSURIZATION CABIN ALTITUDE RATE", "10"}), ({"WING AREA", "100"}), ({"WING SPAN", "10"}),
+                                                   ({"DESIGN SPEED VS0", "88"}), ({"GPS WP NEXT ALT", "100"}), ({"GPS WP VERTICAL SPEED", "1"}), ({"GENERAL ENG FUEL PRESSURE:1", "1.2345"}),
+                                                   ({"GENERAL ENG OIL TEMPERATURE:1", "80.3"}), ({"FUEL WEIGHT PER GALLON", "6"})}
+                       Ui.SetValue(stateFile, "User", value(0), value(1))
+                   Next
+                   Dim main As P3DDataDisplay.frmMain = Ui.Main()
+                   main.cboRecipAirpressure.SelectedItem = "mm/hg"
+                   ShowPage("Reciprocating Engines", main.cboRecipPressure, main.cboRecipTemp)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Manifold pressure") = "596.90"), Ui.Cell(main.dgData, "Manifold pressure"))
+
+                   main.cboAngles.SelectedItem = "Radians"
+                   ShowPage("Control Surfaces")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Aileron average deflection") = "0.10"), Ui.Cell(main.dgData, "Aileron average deflection"))
+
+                   main.cboCabinAltitude.SelectedItem = "Feet"
+                   main.cboCabinRate.SelectedItem = "Metres per second"
+                   ShowPage("Cabin", main.cboCabinDiff)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Cabin altitude rate of change") = "3.05"), Ui.Cell(main.dgData, "Cabin altitude rate of change"))
+
+                   main.cboAMArea.SelectedItem = "Square metres"
+                   main.cboAMSpeed.SelectedItem = "Miles per Hour"
+                   ShowPage("Structural Data", main.cboAMWeight, main.cboAMRateValue)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Wing area") = "9.29"), Ui.Cell(main.dgData, "Wing area"))
+                   Assert.Equal({"3.05", "60.00"}, {Ui.Cell(main.dgData, "Wing span"), Ui.Cell(main.dgData, "Design speed VS0")})
+
+                   main.cboGPSalt.SelectedItem = "Feet"
+                   main.cboGPSvs.SelectedItem = "Feet per second"
+                   ShowPage("GPS", main.cboGPSdistance, main.cboGPSspeed, main.cboGPSLatLon)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "WP next altitude") = "328.08"), Ui.Cell(main.dgData, "WP next altitude"))
+                   Assert.Equal("3.28", Ui.Cell(main.dgData, "WP vertical speed"))
+
+                   main.cboFuelQty.SelectedItem = "Kilograms"
+                   main.cboFuelPress.SelectedItem = "Psf"
+                   main.cboOIlTemp.SelectedItem = "Fahrenheit"
+                   ShowPage("Fuel and Oil Systems", main.cboFuelWeight)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Left main") = "76.20"), Ui.Cell(main.dgData, "Left main"))
+                   Assert.Equal({"177.77", "176.54"}, {Ui.Cell(main.dgData, "Fuel pressure"), Ui.Cell(main.dgData, "Oil temperature")})
+                   main.cboFuelQty.SelectedItem = "Pounds"
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Left main") = "168.00"), Ui.Cell(main.dgData, "Left main"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AvionicsAndElectricalRowsReadTheirOwnValues()
+        Ui.Run(Sub()
+                   Dim stateFile As String = Ui.Connect(Ui.NewMain())
+                   For Each value As String() In {({"NAV TOFROM:1", "1"}), ({"NAV TOFROM:2", "2"}), ({"HSI TF FLAGS", "0"}), ({"COM AVAILABLE:1", "0"}), ({"COM AVAILABLE:2", "0"}),
+                                                   ({"NAV IDENT:1", "SEA"}), ({"NAV IDENT:2", "SEB"}), ({"NAV NAME:1", "Sea"}), ({"NAV NAME:2", "Seb"}), ({"NAV ACTIVE FREQUENCY:1", "4101"}), ({"ELECTRICAL BATTERY BUS VOLTAGE", "27.5"})}
+                       Ui.SetValue(stateFile, "User", value(0), value(1))
+                   Next
+                   Dim main As P3DDataDisplay.frmMain = ShowPage("Avionics", Ui.Main().cboAvionicsASI, Ui.Main().cboAvionicsDist, Ui.Main().cboAvionicsLatLon, Ui.Main().cboAvionicsAlt)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "NAV ident") = "SEA" And Ui.Cell(main.dgData, "NAV ident", 2) = "SEB"), Ui.Cell(main.dgData, "NAV ident"))
+                   Assert.Equal({"to", "from"}, {Ui.Cell(main.dgData, "NAV ToFrom flags"), Ui.Cell(main.dgData, "NAV ToFrom flags", 2)})
+                   Assert.Equal(" 110.05", Ui.Cell(main.dgData, "NAV active freq"))
+
+                   main.cboPage.SelectedItem = "Electrical"
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Battery bus volts") = "27.50"), Ui.Cell(main.dgData, "Battery bus volts"))
+                   Assert.Equal("24.60", Ui.Cell(main.dgData, "Battery voltage"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ChosenPageShowsItsReadersValuesFromDataAndFromEvents()
         Ui.Run(Sub()
                    Dim folder As String = Ui.NewMain()
@@ -116,6 +181,52 @@ Public Class PageTests
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Tailhook handle") = "extended"))
                    Assert.Equal({"25", "yes", "50", "on", "no", "30"}, {"Cable caught by tail hook (pct)", "Holdback bar installed", "Launchbar position  (pct)", "Launchbar switch", "Launchbar held extended", "Surface relative ground speed"}.Select(Function(l) Ui.Cell(main.dgData, l)))
                    Assert.Equal("2", Ui.Cell(main.dgData, "Number of catapults"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PagesAreBuiltAgainWhenTheirDataReturns()
+        Ui.Run(Sub()
+                   Dim stateFile As String = Ui.Connect(Ui.NewMain())
+                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "3")
+                   Assert.True(Ui.WaitFor(Function() P3DDataDisplay.eng_type = 3))
+                   Dim main As P3DDataDisplay.frmMain = ShowPage("Helicopter", Ui.Main().grpHeli.Controls.OfType(Of ComboBox)().ToArray())
+                   Dim shows = Function(header As String) Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = header And main.dgData.Columns(1).Visible)
+                   Assert.True(shows("System"))
+                   For Each type As String In {"0", "3"}
+                       Ui.SetValue(stateFile, "User", "ENGINE TYPE", type)
+                       Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = If(type = "3", "System", "No Data")), type)
+                   Next
+                   Assert.True(main.dgData.Columns(1).Visible)
+                   Assert.Equal(P3DDataDisplay.nHeliItems + 1, main.dgData.Rows.Count)
+
+                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "0")
+                   main = ShowPage("Avionics", main.cboAvionicsASI, main.cboAvionicsDist, main.cboAvionicsLatLon, main.cboAvionicsAlt)
+                   Assert.True(shows("Source"))
+                   Ui.SetValue(stateFile, "User", "COM AVAILABLE:1", "0")
+                   Ui.SetValue(stateFile, "User", "NAV AVAILABLE:1", "0")
+                   Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = "No Data"))
+                   Ui.SetValue(stateFile, "User", "NAV AVAILABLE:1", "1")
+                   Assert.True(shows("Source"))
+                   Assert.Equal(P3DDataDisplay.nAvionicsItems + 1, main.dgData.Rows.Count)
+
+                   main = ShowPage("GPS", main.grpGPS.Controls.OfType(Of ComboBox)().ToArray())
+                   Assert.True(shows("Source"))
+                   Ui.SetValue(stateFile, "User", "GPS GROUND SPEED", "0")
+                   Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = "No Data"))
+                   Ui.SetValue(stateFile, "User", "GPS GROUND SPEED", "180")
+                   Assert.True(shows("Source"))
+
+                   Ui.SetValue(stateFile, "User", "NUMBER OF CATAPULTS", "2")
+                   main.cboCarrierRelSpeed.SelectedItem = "Feet per second"
+                   ShowPage("Carrier Operations")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Number of catapults") = "2"))
+                   For Each count As String In {"0", "4"}
+                       Ui.SetValue(stateFile, "User", "NUMBER OF CATAPULTS", count)
+                       Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = If(count = "0", "No Data", "Source")), count)
+                   Next
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Number of catapults") = "4" And Ui.Cell(main.dgData, "Tailhook handle") = "no"))
+                   Assert.Equal(P3DDataDisplay.nCarrierItems + 1, main.dgData.Rows.Count)
                End Sub)
     End Sub
 

@@ -28,6 +28,17 @@ Public Class WindowTests
                    Click(errorWindow.lblInfo)
                    Assert.Equal("The client ID is not recognised.", errorWindow.lblMsg.Text)
                    Assert.Equal("An event, data definition or request used an ID that was never set up.", errorWindow.txtInfo.Text)
+                   errorWindow.btnOK.PerformClick()
+
+                   ' The last entry's code, and a code with no entry, have no details after them.
+                   For Each code As String In {"37", "99"}
+                       P3DDataDisplay.errorMsg = code
+                       errorWindow = P3DDataDisplay.My.MyProject.Forms.frmError
+                       errorWindow.Show(main)
+                       Assert.Equal("Exception No: " & code, errorWindow.lblException.Text)
+                       Assert.False(errorWindow.lblInfo.Visible)
+                       errorWindow.btnOK.PerformClick()
+                   Next
                End Sub)
     End Sub
 
@@ -48,6 +59,17 @@ Public Class WindowTests
                    Assert.True(main.chkTopmost.Checked And main.TopMost)
                    main.chkTopmost.Checked = False
                    Assert.False(main.TopMost)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MessageBoxFocusesItsDefaultButton()
+        Ui.Run(Sub()
+                   Ui.NewMain()
+                   Dim box As New P3DDataDisplay.cMsgBox("Sure?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.DefaultButton3, "Question", Ui.Main())
+                   box.Show()
+                   Assert.Equal("Cancel", box.ActiveControl?.Text)
+                   box.Close()
                End Sub)
     End Sub
 
