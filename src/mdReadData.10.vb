@@ -24,7 +24,8 @@ Partial Module mdReadData
         frmMain.dgData.ColumnHeadersVisible = True
 
         ' Any eng_type other than 0 hides all data columns and returns before grpRecip is shown,
-        ' so no rows are built and no values are written.
+        ' so no rows are built and no values are written. pageLoad is cleared so that the page is
+        ' built again for a piston engine.
         If eng_type <> 0 Then
             frmMain.dgData.Columns("clData1").Visible = False
             frmMain.dgData.Columns("clData2").Visible = False
@@ -36,6 +37,7 @@ Partial Module mdReadData
             frmMain.dgData.Columns(2).HeaderText = ""
             frmMain.dgData.Columns(3).HeaderText = ""
             frmMain.dgData.Columns(4).HeaderText = ""
+            pageLoad = -1
 
             Exit Sub
         End If
@@ -48,6 +50,7 @@ Partial Module mdReadData
         If pageLoad <> 3 Then
 
             pageLoad = 3
+            frmMain.dgData.Rows.Clear()
 
             For i = 0 To (nRecipItems - 1)
 

@@ -226,7 +226,8 @@ Partial Module mdReadData
         frmMain.dgData.ColumnHeadersVisible = True
 
         ' Any non-zero engine type blanks the headers, hides the racing group and leaves. No rows
-        ' are built, pageLoad is not set and no values are written.
+        ' are built and no values are written; pageLoad is cleared so that the page is built again
+        ' for a piston engine.
         If eng_type <> 0 Then
             frmMain.dgData.Columns(0).HeaderText = "No Data"
             frmMain.dgData.Columns(1).HeaderText = ""
@@ -234,6 +235,7 @@ Partial Module mdReadData
             frmMain.dgData.Columns(3).HeaderText = ""
             frmMain.dgData.Columns(4).HeaderText = ""
             frmMain.grpRacing.Visible = False
+            pageLoad = -1
             Exit Sub
         Else
             frmMain.grpRacing.Visible = True
@@ -242,6 +244,7 @@ Partial Module mdReadData
             ' are not appended again on every update.
             If pageLoad <> 5 Then
                 pageLoad = 5
+                frmMain.dgData.Rows.Clear()
 
                 For s = 0 To nRacingItems - 1
                     ' Clone returns Object, and the implicit cast to DataGridViewRow compiles only

@@ -222,8 +222,9 @@ Partial Module mdReadData
             frmMain.dgData.Columns("clData4").Visible = False
 
             ' The props group is hidden on this path, but grpBlank is only changed in the Else
-            ' branch.
+            ' branch. pageLoad is cleared so that the page is built again for a propeller.
             frmMain.grpProps.Visible = False
+            pageLoad = -1
             Exit Sub
         Else
             frmMain.grpBlank.Visible = False
@@ -235,6 +236,8 @@ Partial Module mdReadData
         ' another 17 rows.
         If pageLoad <> 4 And noEngines > 0 Then
             pageLoad = 4
+            frmMain.dgData.Rows.Clear()
+            frmMain.dgData.Columns("clData1").Visible = True
 
             ' Add rows to datagrid
             For index = 0 To nPropItems - 1

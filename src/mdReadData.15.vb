@@ -18,7 +18,8 @@ Partial Module mdReadData
         frmMain.dgData.ColumnHeadersVisible = True
 
         ' Only eng_type 1 fills the grid. Any other type hides the data columns and the turbine
-        ' group box and returns, so the rows and values are left untouched.
+        ' group box and returns, so the rows and values are left untouched; pageLoad is cleared so
+        ' that the page is built again for a jet.
         If eng_type <> 1 Then
             frmMain.dgData.Columns("clData1").Visible = False
             frmMain.dgData.Columns("clData2").Visible = False
@@ -30,6 +31,7 @@ Partial Module mdReadData
             frmMain.dgData.Columns(3).HeaderText = ""
             frmMain.dgData.Columns(4).HeaderText = ""
             frmMain.grpTurbine.Visible = False
+            pageLoad = -1
             Exit Sub
         Else
             frmMain.grpBlank.Visible = False
@@ -41,6 +43,7 @@ Partial Module mdReadData
             ' Rows are built only on the first call after switching to this page. Later calls skip
             ' this block and just refresh the values.
             pageLoad = 6
+            frmMain.dgData.Rows.Clear()
             For i = 0 To nTurbineItems - 1
                 ' Each new row is cloned from row 0, so the grid must already hold at least one
                 ' row.

@@ -24,9 +24,8 @@ Partial Module mdReadData
         ' values are written.
         If noEngines >= 1 Then
 
-            ' Engine types 2 and 4 get no fuel page. The data columns are hidden and the
-            ' method returns before pageLoad is set, so the grid is built on a later call with
-            ' another engine type.
+            ' Engine types 2 and 4 get no fuel page. The data columns are hidden and pageLoad is
+            ' cleared, so the grid is built again on a later call with another engine type.
             If eng_type = 2 Or eng_type = 4 Then
                 frmMain.dgData.Columns("clData1").Visible = False
                 frmMain.dgData.Columns("clData2").Visible = False
@@ -38,6 +37,7 @@ Partial Module mdReadData
                 frmMain.dgData.Columns(3).HeaderText = ""
                 frmMain.dgData.Columns(4).HeaderText = ""
                 frmMain.grpFuel.Visible = False
+                pageLoad = -1
                 Exit Sub
             Else
                 ' Hiding grpBlank shows the fuel group in its place.
@@ -55,6 +55,11 @@ Partial Module mdReadData
                 ' rows. Only the value loop further down runs each time.
                 If pageLoad <> 2 Then
                     pageLoad = 2
+                    frmMain.dgData.Rows.Clear()
+                    frmMain.dgData.Columns("clData1").Visible = True
+                    frmMain.dgData.Columns("clData2").Visible = True
+                    frmMain.dgData.Columns("clData3").Visible = True
+                    frmMain.dgData.Columns("clData4").Visible = True
                     frmMain.dgData.ColumnHeadersVisible = False 'Turn off top Headers
 
                     For i = 0 To nFuelItems - 1

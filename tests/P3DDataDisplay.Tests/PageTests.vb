@@ -201,6 +201,14 @@ Public Class PageTests
                    Assert.Equal(P3DDataDisplay.nHeliItems + 1, main.dgData.Rows.Count)
 
                    Ui.SetValue(stateFile, "User", "ENGINE TYPE", "0")
+                   Assert.True(Ui.WaitFor(Function() P3DDataDisplay.eng_type = 0))
+                   main = ShowPage("Reciprocating Engines", main.grpRecip.Controls.OfType(Of ComboBox)().ToArray())
+                   Assert.True(shows("Source"))
+                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "1")
+                   Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = "No Data"))
+                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "0")
+                   Assert.True(shows("Source"))
+
                    main = ShowPage("Avionics", main.cboAvionicsASI, main.cboAvionicsDist, main.cboAvionicsLatLon, main.cboAvionicsAlt)
                    Assert.True(shows("Source"))
                    Ui.SetValue(stateFile, "User", "COM AVAILABLE:1", "0")
