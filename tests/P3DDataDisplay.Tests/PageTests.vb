@@ -97,6 +97,15 @@ Public Class PageTests
                    Assert.Equal({"177.77", "176.54"}, {Ui.Cell(main.dgData, "Fuel pressure"), Ui.Cell(main.dgData, "Oil temperature")})
                    main.cboFuelQty.SelectedItem = "Pounds"
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Left main") = "168.00"), Ui.Cell(main.dgData, "Left main"))
+
+                   ' A turboprop's extra fuel row is counted once, and the selector rows follow it.
+                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "5")
+                   Assert.True(Ui.WaitFor(Function() P3DDataDisplay.eng_type = 5))
+                   ShowPage("Fuel and Oil Systems")
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Selector 1 connected to") <> ""))
+                   Ui.WaitFor(Function() False, 1.5)
+                   Assert.Equal(40, P3DDataDisplay.nFuelItems)
+                   Assert.Equal("Tank", Ui.Cell(main.dgData, "Fuel Selector"))
                End Sub)
     End Sub
 
