@@ -43,8 +43,9 @@ Partial Module mdReadData
                     ' The array grows by one slot per exit, so after parsing it holds exactly
                     ' numOfExits types, in file order.
                     ReDim Preserve exitTypes(exitTypes.Length)
-                    ' A line with no comma is recorded as "Unknown". A Nothing line also has no
-                    ' comma, so if the file ends early, the remaining exits become "Unknown".
+                    ' A line with no comma is recorded as "Unknown". A missing line is read as
+                    ' empty and has no comma either, so if the file ends early, the remaining exits
+                    ' become "Unknown".
                     If InStr(addLine, ",") = 0 Then
                         exitTypes(exitTypes.Length - 1) = "Unknown"
                     Else

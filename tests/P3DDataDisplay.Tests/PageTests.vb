@@ -211,28 +211,23 @@ Public Class PageTests
 
                    Ui.SetValue(stateFile, "User", "ENGINE TYPE", "0")
                    Assert.True(Ui.WaitFor(Function() P3DDataDisplay.eng_type = 0))
-                   main = ShowPage("Reciprocating Engines", main.grpRecip.Controls.OfType(Of ComboBox)().ToArray())
-                   Assert.True(shows("Source"))
-                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "1")
-                   Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = "No Data"))
-                   Ui.SetValue(stateFile, "User", "ENGINE TYPE", "0")
-                   Assert.True(shows("Source"))
-
-                   main = ShowPage("Avionics", main.cboAvionicsASI, main.cboAvionicsDist, main.cboAvionicsLatLon, main.cboAvionicsAlt)
-                   Assert.True(shows("Source"))
+                   ' The shown page reads No Data while the variable holds noData, and is built again
+                   ' when it holds data.
+                   Dim dropsAndReturns = Sub(variable As String, noData As String, data As String)
+                                             Assert.True(shows("Source"), variable)
+                                             Ui.SetValue(stateFile, "User", variable, noData)
+                                             Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = "No Data"), variable)
+                                             Ui.SetValue(stateFile, "User", variable, data)
+                                             Assert.True(shows("Source"), variable)
+                                         End Sub
+                   ShowPage("Reciprocating Engines", main.grpRecip.Controls.OfType(Of ComboBox)().ToArray())
+                   dropsAndReturns("ENGINE TYPE", "1", "0")
                    Ui.SetValue(stateFile, "User", "COM AVAILABLE:1", "0")
-                   Ui.SetValue(stateFile, "User", "NAV AVAILABLE:1", "0")
-                   Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = "No Data"))
-                   Ui.SetValue(stateFile, "User", "NAV AVAILABLE:1", "1")
-                   Assert.True(shows("Source"))
+                   ShowPage("Avionics", main.cboAvionicsASI, main.cboAvionicsDist, main.cboAvionicsLatLon, main.cboAvionicsAlt)
+                   dropsAndReturns("NAV AVAILABLE:1", "0", "1")
                    Assert.Equal(P3DDataDisplay.nAvionicsItems + 1, main.dgData.Rows.Count)
-
-                   main = ShowPage("GPS", main.grpGPS.Controls.OfType(Of ComboBox)().ToArray())
-                   Assert.True(shows("Source"))
-                   Ui.SetValue(stateFile, "User", "GPS GROUND SPEED", "0")
-                   Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = "No Data"))
-                   Ui.SetValue(stateFile, "User", "GPS GROUND SPEED", "180")
-                   Assert.True(shows("Source"))
+                   ShowPage("GPS", main.grpGPS.Controls.OfType(Of ComboBox)().ToArray())
+                   dropsAndReturns("GPS GROUND SPEED", "0", "180")
 
                    Ui.SetValue(stateFile, "User", "NUMBER OF CATAPULTS", "2")
                    main.cboCarrierRelSpeed.SelectedItem = "Feet per second"
