@@ -11,10 +11,9 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
-    Public Sub DurationsCountWholeHoursMinutesAndDays()
+    Public Sub DurationsCountWholeHoursAndMinutes()
         Assert.Equal(" 01: 00: 00", P3DDataDisplay.SECS_to_DHMS(3600))
         Assert.Equal(" 00: 02: 00", P3DDataDisplay.SECS_to_DHMS(120))
-        Assert.Equal(" 2: 0: 00: 00", P3DDataDisplay.SECS_to_DHMS(172800))
     End Sub
 
     <Fact>

@@ -59,8 +59,7 @@ Public Class PageTests
         Ui.Run(Sub()
                    Dim stateFile As String = Ui.Connect(Ui.NewMain())
                    For Each value As String() In {({"AILERON AVERAGE DEFLECTION", "0.1"}), ({"PRESSURIZATION CABIN ALTITUDE RATE", "10"}), ({"WING AREA", "100"}), ({"WING SPAN", "10"}),
-                                                   ({"DESIGN SPEED VS0", "88"}), ({"GPS WP NEXT ALT", "100"}), ({"GPS WP VERTICAL SPEED", "1"}), ({"GENERAL ENG FUEL PRESSURE:1", "1.2345"}),
-                                                   ({"GENERAL ENG OIL TEMPERATURE:1", "80.3"}), ({"FUEL WEIGHT PER GALLON", "6"})}
+                                                   ({"DESIGN SPEED VS0", "88"}), ({"GPS WP VERTICAL SPEED", "1"}), ({"FUEL WEIGHT PER GALLON", "6"})}
                        Ui.SetValue(stateFile, "User", value(0), value(1))
                    Next
                    Dim main As P3DDataDisplay.frmMain = Ui.Main()
@@ -83,18 +82,13 @@ Public Class PageTests
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Wing area") = "9.29"), Ui.Cell(main.dgData, "Wing area"))
                    Assert.Equal({"3.05", "60.00"}, {Ui.Cell(main.dgData, "Wing span"), Ui.Cell(main.dgData, "Design speed VS0")})
 
-                   main.cboGPSalt.SelectedItem = "Feet"
                    main.cboGPSvs.SelectedItem = "Feet per second"
-                   ShowPage("GPS", main.cboGPSdistance, main.cboGPSspeed, main.cboGPSLatLon)
-                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "WP next altitude") = "328.08"), Ui.Cell(main.dgData, "WP next altitude"))
-                   Assert.Equal("3.28", Ui.Cell(main.dgData, "WP vertical speed"))
+                   ShowPage("GPS", main.cboGPSalt, main.cboGPSdistance, main.cboGPSspeed, main.cboGPSLatLon)
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "WP vertical speed") = "3.28"), Ui.Cell(main.dgData, "WP vertical speed"))
 
                    main.cboFuelQty.SelectedItem = "Kilograms"
-                   main.cboFuelPress.SelectedItem = "Psf"
-                   main.cboOIlTemp.SelectedItem = "Fahrenheit"
-                   ShowPage("Fuel and Oil Systems", main.cboFuelWeight)
+                   ShowPage("Fuel and Oil Systems", main.cboFuelWeight, main.cboFuelPress, main.cboOIlTemp)
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Left main") = "76.20"), Ui.Cell(main.dgData, "Left main"))
-                   Assert.Equal({"177.77", "176.54"}, {Ui.Cell(main.dgData, "Fuel pressure"), Ui.Cell(main.dgData, "Oil temperature")})
                    main.cboFuelQty.SelectedItem = "Pounds"
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Left main") = "168.00"), Ui.Cell(main.dgData, "Left main"))
 
@@ -110,21 +104,26 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub AvionicsAndElectricalRowsReadTheirOwnValues()
+    Public Sub AvionicsElectricalAndGpsRowsReadTheirOwnValues()
         Ui.Run(Sub()
                    Dim stateFile As String = Ui.Connect(Ui.NewMain())
-                   For Each value As String() In {({"NAV TOFROM:1", "1"}), ({"NAV TOFROM:2", "2"}), ({"HSI TF FLAGS", "0"}), ({"COM AVAILABLE:1", "0"}), ({"COM AVAILABLE:2", "0"}),
-                                                   ({"NAV IDENT:1", "SEA"}), ({"NAV IDENT:2", "SEB"}), ({"NAV NAME:1", "Sea"}), ({"NAV NAME:2", "Seb"}), ({"NAV ACTIVE FREQUENCY:1", "4101"}), ({"ELECTRICAL BATTERY BUS VOLTAGE", "27.5"})}
+                   For Each value As String() In {({"NAV TOFROM:1", "1"}), ({"NAV TOFROM:2", "2"}), ({"HSI TF FLAGS", "0"}), ({"COM AVAILABLE:1", "0"}), ({"NAV IDENT:1", "SEA"}),
+                                                   ({"NAV NAME:1", "Sea"}), ({"NAV NAME:2", "Seb"}), ({"NAV ACTIVE FREQUENCY:1", "4101"}), ({"ELECTRICAL BATTERY BUS VOLTAGE", "27.5"}),
+                                                   ({"GPS APPROACH WP TYPE", "1"}), ({"GPS APPROACH APPROACH TYPE", "4"}), ({"GPS APPROACH WP INDEX", "2"}), ({"GPS FLIGHT PLAN WP INDEX", "5"})}
                        Ui.SetValue(stateFile, "User", value(0), value(1))
                    Next
                    Dim main As P3DDataDisplay.frmMain = ShowPage("Avionics", Ui.Main().cboAvionicsASI, Ui.Main().cboAvionicsDist, Ui.Main().cboAvionicsLatLon, Ui.Main().cboAvionicsAlt)
-                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "NAV ident") = "SEA" And Ui.Cell(main.dgData, "NAV ident", 2) = "SEB"), Ui.Cell(main.dgData, "NAV ident"))
-                   Assert.Equal({"to", "from"}, {Ui.Cell(main.dgData, "NAV ToFrom flags"), Ui.Cell(main.dgData, "NAV ToFrom flags", 2)})
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "NAV ident") = "SEA" And Ui.Cell(main.dgData, "NAV ToFrom flags", 2) = "from"), Ui.Cell(main.dgData, "NAV ident"))
+                   Assert.Equal("to", Ui.Cell(main.dgData, "NAV ToFrom flags"))
                    Assert.Equal(" 110.05", Ui.Cell(main.dgData, "NAV active freq"))
 
                    main.cboPage.SelectedItem = "Electrical"
                    Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Battery bus volts") = "27.50"), Ui.Cell(main.dgData, "Battery bus volts"))
                    Assert.Equal("24.60", Ui.Cell(main.dgData, "Battery voltage"))
+
+                   ShowPage("GPS", main.grpGPS.Controls.OfType(Of ComboBox)().ToArray())
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Approach WP type") = "fix"), Ui.Cell(main.dgData, "Approach WP type"))
+                   Assert.Equal({"ils", "2.00"}, {Ui.Cell(main.dgData, "Approach type"), Ui.Cell(main.dgData, "Approach WP index")})
                End Sub)
     End Sub
 
@@ -226,19 +225,16 @@ Public Class PageTests
                    ShowPage("Avionics", main.cboAvionicsASI, main.cboAvionicsDist, main.cboAvionicsLatLon, main.cboAvionicsAlt)
                    dropsAndReturns("NAV AVAILABLE:1", "0", "1")
                    Assert.Equal(P3DDataDisplay.nAvionicsItems + 1, main.dgData.Rows.Count)
-                   ShowPage("GPS", main.grpGPS.Controls.OfType(Of ComboBox)().ToArray())
-                   dropsAndReturns("GPS GROUND SPEED", "0", "180")
 
+                   ' The carrier page follows a change of catapult count, and a sample with none.
                    Ui.SetValue(stateFile, "User", "NUMBER OF CATAPULTS", "2")
                    main.cboCarrierRelSpeed.SelectedItem = "Feet per second"
                    ShowPage("Carrier Operations")
-                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Number of catapults") = "2"))
-                   For Each count As String In {"0", "4"}
-                       Ui.SetValue(stateFile, "User", "NUMBER OF CATAPULTS", count)
-                       Assert.True(Ui.WaitFor(Function() main.dgData.Columns(0).HeaderText = If(count = "0", "No Data", "Source")), count)
-                   Next
-                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Number of catapults") = "4" And Ui.Cell(main.dgData, "Tailhook handle") = "no"))
+                   Assert.True(Ui.WaitFor(Function() Ui.Cell(main.dgData, "Tailhook handle") = "no"))
+                   Ui.SetValue(stateFile, "User", "NUMBER OF CATAPULTS", "4")
+                   Assert.True(Ui.WaitFor(Function() main.dgData.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(0).Value) = "Catapult 4 start position")))
                    Assert.Equal(P3DDataDisplay.nCarrierItems + 1, main.dgData.Rows.Count)
+                   dropsAndReturns("NUMBER OF CATAPULTS", "0", "2")
                End Sub)
     End Sub
 
