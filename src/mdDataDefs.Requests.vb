@@ -2,10 +2,6 @@ Imports LockheedMartin.Prepar3D.SimConnect
 
 Partial Module mdDataDefs
 
-#Region "Functions"
-
-#End Region
-
 #Region "Subroutines"
 
     ''' <summary>

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports LockheedMartin
 Imports LockheedMartin.Prepar3D.SimConnect
 
 Partial Module mdReadData

@@ -3,13 +3,8 @@ Option Explicit On
 
 Imports System.Math
 Imports LockheedMartin.Prepar3D.SimConnect
-Imports Microsoft.VisualBasic.DateAndTime
-Imports Microsoft.VisualBasic.FileIO.FileSystem
-Imports Microsoft.VisualBasic.Strings
 
 Partial Module mdReadData
-
-    Private n As String
 
     ''' <summary>
     ''' Fills the first data column of dgData from one engine sample and builds the recip row layout

@@ -3,8 +3,6 @@ Option Explicit On
 
 Imports System
 Imports LockheedMartin.Prepar3D.SimConnect
-Imports P3DDataDisplay.frmDataSending
-Imports P3DDataDisplay.mdConversions
 
 Partial Module mdReadData
 

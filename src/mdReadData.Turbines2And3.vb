@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports LockheedMartin.Prepar3D.SimConnect
-Imports VB = Microsoft.VisualBasic
 Partial Module mdReadData
 
     ''' <summary>
