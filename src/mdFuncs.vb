@@ -1664,19 +1664,19 @@ Module mdFuncs
 
     Friend Sub runUpdate()
 
-        Dim X As String = Nothing
+        Dim msg As String = Nothing
         Dim regDir As String = Nothing
 
         ' Soft warning
-        X = "Confirm update database? This may take some minutes to complete." & vbNewLine
+        msg = "Confirm update database? This may take some minutes to complete." & vbNewLine
         ' The reconnect notice is added only while connected, since otherwise there is nothing to
         ' drop.
         If p3dConnected <> 0 Then
-            X = X & "P3D Data Display will disconnect during this process" & vbNewLine
-            X = X & "and will automatically reconnect when it is finished." & vbNewLine
+            msg = msg & "P3D Data Display will disconnect during this process" & vbNewLine
+            msg = msg & "and will automatically reconnect when it is finished." & vbNewLine
         End If
 
-        Dim frmMsg As New cMsgBox(X, vbYesNo + vbQuestion, "Update Database", frmMain)
+        Dim frmMsg As New cMsgBox(msg, vbYesNo + vbQuestion, "Update Database", frmMain)
         frmMsg.Owner = frmMain
         If frmMsg.ShowDialog() = Windows.Forms.DialogResult.No Then Exit Sub
 
@@ -1695,10 +1695,10 @@ Module mdFuncs
             My.Computer.FileSystem.CopyFile("makerwys.exe", activeVersion & "makerwys.exe", True)
             My.Computer.FileSystem.CopyFile("LorbySceneryExport.exe", activeVersion & "LorbySceneryExport.exe", True)
         Catch ex As Exception
-            X = "File copy failed. Either you do not" & vbNewLine
-            X = X & "have write access to the Prepar3D folder or" & vbNewLine
-            X = X & "an instance of Make Runways is already running." & vbNewLine
-            Dim frmMsg2 As New cMsgBox(X, vbYesNo + vbQuestion, "Update Database", frmMain)
+            msg = "File copy failed. Either you do not" & vbNewLine
+            msg = msg & "have write access to the Prepar3D folder or" & vbNewLine
+            msg = msg & "an instance of Make Runways is already running." & vbNewLine
+            Dim frmMsg2 As New cMsgBox(msg, vbYesNo + vbQuestion, "Update Database", frmMain)
             frmMsg2.Owner = frmMain
             frmMsg2.ShowDialog()
             Exit Sub
@@ -1719,7 +1719,7 @@ Module mdFuncs
 
         Dim X As Integer = 0
         Dim Y As Integer = 0
-        Dim Z As Integer = 0
+        Dim found As Integer = 0
         Dim currentLine As String = Nothing
         Dim Country As String = Nothing
         Dim State As String = Nothing
@@ -1735,12 +1735,13 @@ Module mdFuncs
         ReDim arptdata(-1)
 
         For X = 0 To UBound(icaodata)
-            If Z = 1 Then Exit For
+            If found = 1 Then Exit For
             currentLine = icaodata(X).ToString
             ' InStr tests for the code anywhere in the line, so the first line containing it
-            ' starts the block. Setting Z stops the outer loop after that one block is copied.
+            ' starts the block. Setting found stops the outer loop after that one block is
+            ' copied.
             If InStr(currentLine, icaocode) Then
-                Z = 1
+                found = 1
                 For Y = X To UBound(icaodata)
                     currentLine = icaodata(Y).ToString
                     ' The block copied runs from the matching line up to and including the first
@@ -1822,10 +1823,10 @@ Module mdFuncs
     Public Sub getRunwayData(ByVal rwy As String)
 
         Dim X As Integer = 0
-        Dim Y As Integer = 0
+        Dim inRunway As Integer = 0
         Dim Threshold1 As String = Nothing
         Dim Threshold2 As String = Nothing
-        Dim vasi As Integer = 0
+        Dim noIls As Integer = 0
         Dim vasi_l As Integer = 0
         Dim vasi_r As Integer = 0
         Dim lights As Integer = 0
@@ -1839,22 +1840,22 @@ Module mdFuncs
         rwy = LCase(rwy)
         For X = 0 To UBound(arptdata)
             ' This is a prefix match on the id, so the first runway whose id starts with rwy is
-            ' the one read. Y stays 1 from that line until the first "</runway>" after it ends the
-            ' loop.
+            ' the one read. inRunway stays 1 from that line until the first "</runway>" after it
+            ' ends the loop.
             If InStr(LCase(arptdata(X).ToString), "runway id=" + """" + rwy) Then
-                Y = 1
+                inRunway = 1
             End If
-            If Y = 1 Then
+            If inRunway = 1 Then
                 If InStr(LCase(arptdata(X).ToString), "</runway>") Then
                     Exit For
                 End If
                 If InStr(LCase(arptdata(X).ToString), "ilsfreq") Then
                     currentLine = stripXML(arptdata(X).ToString)
                     frmMain.lstILS.Items.Add("Freq: " & currentLine)
-                    ' An empty ILS frequency sets vasi, and after the loop the ILS list is
+                    ' An empty ILS frequency sets noIls, and after the loop the ILS list is
                     ' replaced with a single "None".
                     If currentLine = "" Then
-                        vasi = 1
+                        noIls = 1
                     End If
                 End If
                 If InStr(LCase(arptdata(X).ToString), "ilshdg") Then
@@ -2076,7 +2077,7 @@ Module mdFuncs
         End If
         ' Applied after the closed check, so an empty ILS frequency still shows "None" in the ILS
         ' list even for a closed runway.
-        If vasi = 1 Then
+        If noIls = 1 Then
             frmMain.lstILS.Items.Clear()
             frmMain.lstILS.Items.Add("None")
         End If
@@ -2122,8 +2123,8 @@ Module mdFuncs
         ' Sets the item spacing by writing a non-public CheckedListBox field through reflection.
         ' If the running framework has no instance field with this exact name, GetField returns
         ' Nothing and the late-bound SetValue call fails with a NullReferenceException.
-        Dim X As Object = GetType(CheckedListBox).GetField("scaledListItemBordersHeight", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        X.SetValue(boxname, height)
+        Dim field As Object = GetType(CheckedListBox).GetField("scaledListItemBordersHeight", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        field.SetValue(boxname, height)
 
     End Sub
 

@@ -9,7 +9,7 @@ Module mdGlobalVars
     Friend active_flag As Integer = 2
     Friend ver As String = "3.4.1"
     Friend prevObject As String = Nothing
-    Friend simObjectFolder As String = Nothing
+    Friend aircraftCfgPath As String = Nothing
     Friend numOfExits As Integer = 0
     Friend showAddData As Integer = 0
     Friend radius As Integer = 0
@@ -68,10 +68,6 @@ Module mdGlobalVars
     Friend errorMsg As String = Nothing
     Friend latitude As Double = 0
     Friend longitude As Double = 0
-    ''' <summary>
-    ''' Pounds in one kilogram. Multiplying 10 kg by it gives 22.0462 lb.
-    ''' </summary>
-    Friend kilo As Double = 2.20462
     Friend sConfigFile As String = Nothing
     Friend sKeyName As String = Nothing
     Friend sSectionName As String = Nothing

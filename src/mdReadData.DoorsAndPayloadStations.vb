@@ -8,7 +8,7 @@ Partial Module mdReadData
     Public Sub readDoors(ByVal doors As Doors_Data)
         Dim count As Integer = 0
         Dim addLine As String = Nothing
-        Dim readComma As Integer
+        Dim slashPos As Integer
         Dim exitTypes() As String = New String() {}
 
         Dim fileread As New fileRW
@@ -32,7 +32,7 @@ Partial Module mdReadData
         End If
 
         'Look in aircraft.cfg file to get door type
-        addLine = fileread.readLine(simObjectFolder, 0)
+        addLine = fileread.readLine(aircraftCfgPath, 0)
 
         While addLine IsNot Nothing
             addLine = Trim(addLine)
@@ -53,9 +53,9 @@ Partial Module mdReadData
                         ' to "exit.1 = 0.5, 0.0, 0.0, 1 ". Trailing characters outside "0" to "2"
                         ' are then stripped, leaving "...1", which maps to Cargo below. With no
                         ' "/", the line is left whole and only its last character is tested.
-                        readComma = InStr(addLine, "/")
-                        If readComma Then
-                            addLine = Left(addLine, readComma - 1)
+                        slashPos = InStr(addLine, "/")
+                        If slashPos Then
+                            addLine = Left(addLine, slashPos - 1)
                             ' This is a string comparison, so stripping stops at the first
                             ' trailing character from "0" to "2". A trailing "3" to "9" is
                             ' dropped, not matched.
@@ -78,7 +78,7 @@ Partial Module mdReadData
                         End If
                         exitTypes(exitTypes.Length - 1) = addLine
                     End If
-                    addLine = Trim(fileread.readLine(simObjectFolder, 0))
+                    addLine = Trim(fileread.readLine(aircraftCfgPath, 0))
                 Next
                 Exit While
             End If
@@ -87,7 +87,7 @@ Partial Module mdReadData
             If InStr(addLine, "number_of_exits") Then
                 readExits = 1
             End If
-            addLine = fileread.readLine(simObjectFolder, 0)
+            addLine = fileread.readLine(aircraftCfgPath, 0)
         End While
 
 

@@ -14,10 +14,10 @@ Partial Module mdReadData
 
         Dim i As Integer
         Dim k As Integer
-        Dim xx As Double
-        Dim dummy As String
+        Dim value As Double
+        Dim s As String
 
-        Dim dum As Double
+        Dim qtyFactor As Double
         Dim FuelWeight As Double
 
         ' With no engines reported, nothing on the page is touched: no rows are built and no
@@ -316,19 +316,19 @@ Partial Module mdReadData
                         FuelWeight = 6.7
                     End If
 
-                    ' dum is the factor applied to raw tank values, which are US gallons.
+                    ' qtyFactor is the factor applied to raw tank values, which are US gallons.
                     ' Examples: Pounds with JetA gives 6.7, so a level of 100 shows as 670.00;
                     ' UK Gallons gives 0.83267. Any other text (US Gallons) falls to the last
                     ' branch and shows raw values unchanged.
                     If frmMain.cboFuelQty.Text = "UK Gallons" Then
-                        dum = US_to_UKGal(1)
+                        qtyFactor = US_to_UKGal(1)
                     ElseIf frmMain.cboFuelQty.Text = "Pounds" Then
-                        dum = FuelWeight
+                        qtyFactor = FuelWeight
                     ElseIf frmMain.cboFuelQty.Text = "Kilograms" Then
-                        ' Depends on the module value kilo, the pounds in a kilogram.
-                        dum = FuelWeight / kilo
+                        ' KILOGRAM_POUND_FACTOR is the pounds in a kilogram.
+                        qtyFactor = FuelWeight / KILOGRAM_POUND_FACTOR
                     Else
-                        dum = 1
+                        qtyFactor = 1
                     End If
 
                     ' One pass over every grid row, including the selector rows appended after
@@ -337,69 +337,69 @@ Partial Module mdReadData
                     For i = 0 To nFuelItems + fuel.numTankSelectors - 1
                         If i = 1 Then
                             ' Column 1 holds capacity and column 2 the current level, both
-                            ' scaled by the same factor dum.
-                            frmMain.dgData(1, i).Value = (fuel.centreTankCap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.centreTankLevel * dum).ToString("##0.00")
+                            ' scaled by the same factor qtyFactor.
+                            frmMain.dgData(1, i).Value = (fuel.centreTankCap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.centreTankLevel * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 2 Then
-                            frmMain.dgData(1, i).Value = (fuel.centreTank2Cap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.centreTank2Level * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.centreTank2Cap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.centreTank2Level * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 3 Then
-                            frmMain.dgData(1, i).Value = (fuel.centreTank3Cap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.centreTank3Level * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.centreTank3Cap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.centreTank3Level * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 4 Then
-                            frmMain.dgData(1, i).Value = (fuel.externalTank1Cap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.externalTank1Level * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.externalTank1Cap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.externalTank1Level * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 5 Then
-                            frmMain.dgData(1, i).Value = (fuel.externalTank2Cap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.externalTank2Level * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.externalTank2Cap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.externalTank2Level * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 6 Then
-                            frmMain.dgData(1, i).Value = (fuel.leftAuxTankCap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.leftAuxTankLevel * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.leftAuxTankCap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.leftAuxTankLevel * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 7 Then
-                            frmMain.dgData(1, i).Value = (fuel.leftMainTankCap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.leftMainTankLevel * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.leftMainTankCap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.leftMainTankLevel * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 8 Then
-                            frmMain.dgData(1, i).Value = (fuel.leftTipTankCap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.leftTipTankLevel * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.leftTipTankCap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.leftTipTankLevel * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 9 Then
-                            frmMain.dgData(1, i).Value = (fuel.rightAuxTankCap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.rightAuxTankLevel * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.rightAuxTankCap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.rightAuxTankLevel * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 10 Then
-                            frmMain.dgData(1, i).Value = (fuel.rightMainTankCap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.rightMainTankLevel * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.rightMainTankCap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.rightMainTankLevel * qtyFactor).ToString("##0.00")
                         End If
 
                         If i = 11 Then
-                            frmMain.dgData(1, i).Value = (fuel.rightTipTankCap * dum).ToString("##0.00")
-                            frmMain.dgData(2, i).Value = (fuel.rightTipTankLevel * dum).ToString("##0.00")
+                            frmMain.dgData(1, i).Value = (fuel.rightTipTankCap * qtyFactor).ToString("##0.00")
+                            frmMain.dgData(2, i).Value = (fuel.rightTipTankLevel * qtyFactor).ToString("##0.00")
                         End If
 
                         ' Total capacity is shown with no decimals, while total quantity keeps
                         ' two.
                         If i = 14 Then
-                            frmMain.dgData(1, i).Value = (fuel.fuelTotalCapacity * dum).ToString("####0")
+                            frmMain.dgData(1, i).Value = (fuel.fuelTotalCapacity * qtyFactor).ToString("####0")
                         End If
 
                         If i = 15 Then
-                            frmMain.dgData(1, i).Value = (fuel.fuelTotalQty * dum).ToString("###0.00")
+                            frmMain.dgData(1, i).Value = (fuel.fuelTotalQty * qtyFactor).ToString("###0.00")
                         End If
 
                         If i = 16 Then
@@ -413,13 +413,13 @@ Partial Module mdReadData
                             End If
 
                             ' This row and the next use the weight box, not the quantity box.
-                            ' Either kilo divides the raw value or the raw value is shown as
-                            ' is.
+                            ' Either KILOGRAM_POUND_FACTOR divides the raw value or the raw
+                            ' value is shown as is.
                             If frmMain.cboFuelWeight.Text = "Kilograms" Then
                                 If fuel.fuelWeightPerGallon = 6 Then
-                                    frmMain.dgData(1, i).Value = (fuel.fuelWeightPerGallon / kilo).ToString("##0.00")
+                                    frmMain.dgData(1, i).Value = (fuel.fuelWeightPerGallon / KILOGRAM_POUND_FACTOR).ToString("##0.00")
                                 Else
-                                    frmMain.dgData(1, i).Value = (fuel.fuelWeightPerGallon / kilo).ToString("##0.00")
+                                    frmMain.dgData(1, i).Value = (fuel.fuelWeightPerGallon / KILOGRAM_POUND_FACTOR).ToString("##0.00")
                                 End If
                             Else
                                 If fuel.fuelWeightPerGallon = 6 Then
@@ -432,7 +432,7 @@ Partial Module mdReadData
 
                         If i = 17 Then
                             If frmMain.cboFuelWeight.Text = "Kilograms" Then
-                                frmMain.dgData(1, i).Value = (fuel.fuelWeightTotal / kilo).ToString("##0.00")
+                                frmMain.dgData(1, i).Value = (fuel.fuelWeightTotal / KILOGRAM_POUND_FACTOR).ToString("##0.00")
                             Else
                                 frmMain.dgData(1, i).Value = fuel.fuelWeightTotal.ToString("#0.00")
                             End If
@@ -448,32 +448,32 @@ Partial Module mdReadData
                             ' Any non-zero value shows as "true"; only an exact 0 shows as
                             ' "false". Crossfeed below follows the same rule with "on" and
                             ' "off".
-                            xx = CDbl(fuel.unlimitedFuel)
-                            If xx.ToString = "0" Then
-                                dummy = "false"
+                            value = CDbl(fuel.unlimitedFuel)
+                            If value.ToString = "0" Then
+                                s = "false"
                             Else
-                                dummy = "true"
+                                s = "true"
                             End If
-                            frmMain.dgData(1, i).Value = dummy
+                            frmMain.dgData(1, i).Value = s
                         End If
 
                         If i = 20 Then
-                            xx = CDbl(fuel.fuelCrossFeed)
-                            If xx.ToString = "0" Then
-                                dummy = "off"
+                            value = CDbl(fuel.fuelCrossFeed)
+                            If value.ToString = "0" Then
+                                s = "off"
                             Else
-                                dummy = "on"
+                                s = "on"
                             End If
-                            frmMain.dgData(1, i).Value = dummy
+                            frmMain.dgData(1, i).Value = s
                         End If
 
                         If i = 21 Then
                             ' A count of zero shows as "none" rather than 0.
-                            xx = fuel.numTankSelectors
-                            If xx.ToString = "0" Then
+                            value = fuel.numTankSelectors
+                            If value.ToString = "0" Then
                                 frmMain.dgData(1, i).Value = "none"
                             Else
-                                frmMain.dgData(1, i).Value = xx.ToString
+                                frmMain.dgData(1, i).Value = value.ToString
                             End If
                         End If
 
@@ -548,21 +548,21 @@ Partial Module mdReadData
                                 End If
                                 frmMain.dgData(1, i).Value = fuel.fuel_press_eng1.ToString("#0.00")
                             Else
-                                ' The converted value goes through the Double xx.
+                                ' The converted value goes through the Double value.
                                 If noEngines > 3 Then
-                                    xx = PSI_to_PSF(fuel.fuel_press_eng4)
-                                    frmMain.dgData(4, i).Value = xx.ToString("#0.00")
+                                    value = PSI_to_PSF(fuel.fuel_press_eng4)
+                                    frmMain.dgData(4, i).Value = value.ToString("#0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    xx = PSI_to_PSF(fuel.fuel_press_eng3)
-                                    frmMain.dgData(3, i).Value = xx.ToString("#0.00")
+                                    value = PSI_to_PSF(fuel.fuel_press_eng3)
+                                    frmMain.dgData(3, i).Value = value.ToString("#0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    xx = PSI_to_PSF(fuel.fuel_press_eng2)
-                                    frmMain.dgData(2, i).Value = xx.ToString("#0.00")
+                                    value = PSI_to_PSF(fuel.fuel_press_eng2)
+                                    frmMain.dgData(2, i).Value = value.ToString("#0.00")
                                 End If
-                                xx = PSI_to_PSF(fuel.fuel_press_eng1)
-                                frmMain.dgData(1, i).Value = xx.ToString("#0.00")
+                                value = PSI_to_PSF(fuel.fuel_press_eng1)
+                                frmMain.dgData(1, i).Value = value.ToString("#0.00")
 
                             End If
                         End If
@@ -574,52 +574,52 @@ Partial Module mdReadData
                             If i = 29 Then
                                 If noEngines > 3 Then
                                     If fuel.turbine_fuel_available_eng4 = 0 Then
-                                        dummy = "no"
+                                        s = "no"
                                     Else
-                                        dummy = "yes"
+                                        s = "yes"
                                     End If
-                                    frmMain.dgData(4, i).Value = dummy
+                                    frmMain.dgData(4, i).Value = s
                                 End If
                                 If noEngines > 2 Then
                                     If fuel.turbine_fuel_available_eng3 = 0 Then
-                                        dummy = "no"
+                                        s = "no"
                                     Else
-                                        dummy = "yes"
+                                        s = "yes"
                                     End If
-                                    frmMain.dgData(3, i).Value = dummy
+                                    frmMain.dgData(3, i).Value = s
                                 End If
                                 If noEngines > 1 Then
                                     If fuel.turbine_fuel_available_eng2 = 0 Then
-                                        dummy = "no"
+                                        s = "no"
                                     Else
-                                        dummy = "yes"
+                                        s = "yes"
                                     End If
-                                    frmMain.dgData(2, i).Value = dummy
+                                    frmMain.dgData(2, i).Value = s
                                 End If
                                 If fuel.turbine_fuel_available_eng1 = 0 Then
-                                    dummy = "no"
+                                    s = "no"
                                 Else
-                                    dummy = "yes"
+                                    s = "yes"
                                 End If
 
-                                frmMain.dgData(1, i).Value = dummy
+                                frmMain.dgData(1, i).Value = s
                             End If
 
                             If i = 30 Then
                                 If noEngines > 3 Then
-                                    ' Flow is divided by dum, while tank values were
+                                    ' Flow is divided by qtyFactor, while tank values were
                                     ' multiplied by it. With JetA and the default quantity
-                                    ' choice, dum is 6.7, so a raw 670 shows as 100.00. With
-                                    ' Pounds, dum is 1 and the raw value shows.
-                                    frmMain.dgData(4, i).Value = (fuel.turbine_fuel_flow_eng4 / dum).ToString("#0.00")
+                                    ' choice, qtyFactor is 6.7, so a raw 670 shows as 100.00. With
+                                    ' Pounds, qtyFactor is 1 and the raw value shows.
+                                    frmMain.dgData(4, i).Value = (fuel.turbine_fuel_flow_eng4 / qtyFactor).ToString("#0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    frmMain.dgData(3, i).Value = (fuel.turbine_fuel_flow_eng3 / dum).ToString("#0.00")
+                                    frmMain.dgData(3, i).Value = (fuel.turbine_fuel_flow_eng3 / qtyFactor).ToString("#0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    frmMain.dgData(2, i).Value = (fuel.turbine_fuel_flow_eng2 / dum).ToString("#0.00")
+                                    frmMain.dgData(2, i).Value = (fuel.turbine_fuel_flow_eng2 / qtyFactor).ToString("#0.00")
                                 End If
-                                frmMain.dgData(1, i).Value = (fuel.turbine_fuel_flow_eng1 / dum).ToString("#0.00")
+                                frmMain.dgData(1, i).Value = (fuel.turbine_fuel_flow_eng1 / qtyFactor).ToString("#0.00")
                             End If
                         End If
 
@@ -628,49 +628,49 @@ Partial Module mdReadData
                             If i = 29 Then
                                 If noEngines > 3 Then
                                     If fuel.recip_fuel_available_eng4 = 0 Then
-                                        dummy = "no"
+                                        s = "no"
                                     Else
-                                        dummy = "yes"
+                                        s = "yes"
                                     End If
-                                    frmMain.dgData(4, i).Value = dummy
+                                    frmMain.dgData(4, i).Value = s
                                 End If
                                 If noEngines > 2 Then
                                     If fuel.recip_fuel_available_eng3 = 0 Then
-                                        dummy = "no"
+                                        s = "no"
                                     Else
-                                        dummy = "yes"
+                                        s = "yes"
                                     End If
-                                    frmMain.dgData(3, i).Value = dummy
+                                    frmMain.dgData(3, i).Value = s
                                 End If
                                 If noEngines > 1 Then
                                     If fuel.recip_fuel_available_eng2 = 0 Then
-                                        dummy = "no"
+                                        s = "no"
                                     Else
-                                        dummy = "yes"
+                                        s = "yes"
                                     End If
-                                    frmMain.dgData(2, i).Value = dummy
+                                    frmMain.dgData(2, i).Value = s
                                 End If
                                 If fuel.recip_fuel_available_eng1 = 0 Then
-                                    dummy = "no"
+                                    s = "no"
                                 Else
-                                    dummy = "yes"
+                                    s = "yes"
                                 End If
 
-                                frmMain.dgData(1, i).Value = dummy
+                                frmMain.dgData(1, i).Value = s
                             End If
 
                             If i = 30 Then
                                 If noEngines > 3 Then
-                                    ' Same division by dum as the turboprop flow row.
-                                    frmMain.dgData(4, i).Value = (fuel.recip_fuel_flow_eng4 / dum).ToString("#0.00")
+                                    ' Same division by qtyFactor as the turboprop flow row.
+                                    frmMain.dgData(4, i).Value = (fuel.recip_fuel_flow_eng4 / qtyFactor).ToString("#0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    frmMain.dgData(3, i).Value = (fuel.recip_fuel_flow_eng3 / dum).ToString("#0.00")
+                                    frmMain.dgData(3, i).Value = (fuel.recip_fuel_flow_eng3 / qtyFactor).ToString("#0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    frmMain.dgData(2, i).Value = (fuel.recip_fuel_flow_eng2 / dum).ToString("#0.00")
+                                    frmMain.dgData(2, i).Value = (fuel.recip_fuel_flow_eng2 / qtyFactor).ToString("#0.00")
                                 End If
-                                frmMain.dgData(1, i).Value = (fuel.recip_fuel_flow_eng1 / dum).ToString("#0.00")
+                                frmMain.dgData(1, i).Value = (fuel.recip_fuel_flow_eng1 / qtyFactor).ToString("#0.00")
                             End If
                         End If
 
@@ -705,21 +705,21 @@ Partial Module mdReadData
                                 frmMain.dgData(1, i).Value = fuel.oil_pressure_eng1.ToString("#0.00")
                             Else
                                 ' As with fuel pressure, the converted value passes through
-                                ' the Double xx before formatting.
+                                ' the Double value before formatting.
                                 If noEngines > 3 Then
-                                    xx = PSF_to_PSI(fuel.oil_pressure_eng4)
-                                    frmMain.dgData(4, i).Value = xx.ToString("#0.00")
+                                    value = PSF_to_PSI(fuel.oil_pressure_eng4)
+                                    frmMain.dgData(4, i).Value = value.ToString("#0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    xx = PSF_to_PSI(fuel.oil_pressure_eng3)
-                                    frmMain.dgData(3, i).Value = xx.ToString("#0.00")
+                                    value = PSF_to_PSI(fuel.oil_pressure_eng3)
+                                    frmMain.dgData(3, i).Value = value.ToString("#0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    xx = PSF_to_PSI(fuel.oil_pressure_eng2)
-                                    frmMain.dgData(2, i).Value = xx.ToString("#0.00")
+                                    value = PSF_to_PSI(fuel.oil_pressure_eng2)
+                                    frmMain.dgData(2, i).Value = value.ToString("#0.00")
                                 End If
-                                xx = PSF_to_PSI(fuel.oil_pressure_eng1)
-                                frmMain.dgData(1, i).Value = xx.ToString("#0.00")
+                                value = PSF_to_PSI(fuel.oil_pressure_eng1)
+                                frmMain.dgData(1, i).Value = value.ToString("#0.00")
                             End If
                         End If
 
@@ -739,19 +739,19 @@ Partial Module mdReadData
                                 frmMain.dgData(1, i).Value = fuel.oil_temp_eng1.ToString("##0.00")
                             Else
                                 If noEngines > 3 Then
-                                    xx = C_to_F(fuel.oil_temp_eng4)
-                                    frmMain.dgData(4, i).Value = xx.ToString("##0.00")
+                                    value = C_to_F(fuel.oil_temp_eng4)
+                                    frmMain.dgData(4, i).Value = value.ToString("##0.00")
                                 End If
                                 If noEngines > 2 Then
-                                    xx = C_to_F(fuel.oil_temp_eng3)
-                                    frmMain.dgData(3, i).Value = xx.ToString("##0.00")
+                                    value = C_to_F(fuel.oil_temp_eng3)
+                                    frmMain.dgData(3, i).Value = value.ToString("##0.00")
                                 End If
                                 If noEngines > 1 Then
-                                    xx = C_to_F(fuel.oil_temp_eng2)
-                                    frmMain.dgData(2, i).Value = xx.ToString("##0.00")
+                                    value = C_to_F(fuel.oil_temp_eng2)
+                                    frmMain.dgData(2, i).Value = value.ToString("##0.00")
                                 End If
-                                xx = C_to_F(fuel.oil_temp_eng1)
-                                frmMain.dgData(1, i).Value = xx.ToString("##0.00")
+                                value = C_to_F(fuel.oil_temp_eng1)
+                                frmMain.dgData(1, i).Value = value.ToString("##0.00")
                             End If
                         End If
 
@@ -780,51 +780,51 @@ Partial Module mdReadData
                                     ' Starting from Nothing, the first concatenation yields
                                     ' just the first entry. Entries are joined with CR/LF,
                                     ' with no break after the last one.
-                                    dummy = Nothing
+                                    s = Nothing
                                     For k = 0 To selector1Mask.Length - 1
-                                        dummy = dummy + selector1Mask(k).ToString
+                                        s = s + selector1Mask(k).ToString
                                         If k < selector1Mask.Length - 1 Then
-                                            dummy = dummy + vbCrLf
+                                            s = s + vbCrLf
                                         End If
                                     Next k
-                                    frmMain.dgData(1, i + 1).Value = dummy
+                                    frmMain.dgData(1, i + 1).Value = s
                                 End If
                             End If
                             If i = nFuelItems + 1 Then
                                 If selector2Mask.Length > 0 Then
-                                    dummy = Nothing
+                                    s = Nothing
                                     For k = 0 To selector2Mask.Length - 1
-                                        dummy = dummy + selector2Mask(k).ToString
+                                        s = s + selector2Mask(k).ToString
                                         If k < selector2Mask.Length - 1 Then
-                                            dummy = dummy + vbCrLf
+                                            s = s + vbCrLf
                                         End If
                                     Next
-                                    frmMain.dgData(1, i + 1).Value = dummy
+                                    frmMain.dgData(1, i + 1).Value = s
                                 End If
                             End If
 
                             If i = nFuelItems + 2 Then
                                 If selector3Mask.Length > 0 Then
-                                    dummy = Nothing
+                                    s = Nothing
                                     For k = 0 To selector3Mask.Length - 1
-                                        dummy = dummy + selector3Mask(k).ToString
+                                        s = s + selector3Mask(k).ToString
                                         If k < selector3Mask.Length - 1 Then
-                                            dummy = dummy + vbCrLf
+                                            s = s + vbCrLf
                                         End If
                                     Next
-                                    frmMain.dgData(1, i + 1).Value = dummy
+                                    frmMain.dgData(1, i + 1).Value = s
                                 End If
                             End If
                             If i = nFuelItems + 3 Then
                                 If selector4Mask.Length > 0 Then
-                                    dummy = Nothing
+                                    s = Nothing
                                     For k = 0 To selector4Mask.Length - 1
-                                        dummy = dummy + selector4Mask(k).ToString
+                                        s = s + selector4Mask(k).ToString
                                         If k < selector4Mask.Length - 1 Then
-                                            dummy = dummy + vbCrLf
+                                            s = s + vbCrLf
                                         End If
                                     Next
-                                    frmMain.dgData(1, i + 1).Value = dummy
+                                    frmMain.dgData(1, i + 1).Value = s
                                 End If
                             End If
                         End If

@@ -11,7 +11,7 @@ Partial Module mdReadData
         ' Every row but the current position goes through this one Double, including flags and
         ' counts. A count of 3 is therefore shown as "3.00" by the "##0.00" format, and a flag is
         ' tested through its Double text.
-        Dim Val As Double = 0
+        Dim value As Double = 0
         ' This holds the text for the current position, the yes/no, true/false and coded rows. It
         ' is reassigned in each branch that uses it before being written to the grid.
         Dim aValString As String = Nothing
@@ -163,31 +163,31 @@ Partial Module mdReadData
 
                     If i = 2 Then
                         'Current altitude
-                        Val = gps.curralt
+                        value = gps.curralt
                         ' With any altitude unit other than "Feet", the value from gps.curralt is
                         ' shown unchanged.
-                        If frmMain.cboGPSalt.Text = "Feet" Then Val = MTR_to_FT(Val)
+                        If frmMain.cboGPSalt.Text = "Feet" Then value = MTR_to_FT(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString
+                        frmMain.dgData.Item(1, i).Value = value.ToString
                     End If
 
                     If i = 3 Then
                         'Magnetic variation
-                        Val = gps.magvar
+                        value = gps.magvar
                         ' Angles here are passed through Rad_to_Deg before display, and the same
                         ' is done for every heading, track and bearing row below. The latitude and
                         ' longitude rows are not converted this way.
-                        Val = Rad_to_Deg(Val)
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString
+                        frmMain.dgData.Item(1, i).Value = value.ToString
                     End If
 
                     If i = 4 Then
                         'Flight plan active
-                        Val = gps.active_flight_plan
+                        value = gps.active_flight_plan
                         ' A flag reads "no" only when its Double text is exactly "0". Any other
                         ' value, including fractions or negatives, shows as "yes".
-                        If Val.ToString = "0" Then
+                        If value.ToString = "0" Then
                             aValString = "no"
                         Else
                             aValString = "yes"
@@ -198,8 +198,8 @@ Partial Module mdReadData
 
                     If i = 5 Then
                         'Waypoint active
-                        Val = gps.active_waypoint
-                        If Val.ToString = "0" Then
+                        value = gps.active_waypoint
+                        If value.ToString = "0" Then
                             aValString = "no"
                         Else
                             aValString = "yes"
@@ -210,10 +210,10 @@ Partial Module mdReadData
 
                     If i = 6 Then
                         'Direct to active
-                        Val = gps.direct_to
+                        value = gps.direct_to
                         ' This flag and the ones after it show "false" and "true", while the two
                         ' rows above show "no" and "yes".
-                        If Val.ToString = "0" Then
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -224,8 +224,8 @@ Partial Module mdReadData
 
                     If i = 7 Then
                         'Arrived
-                        Val = gps.arrived
-                        If Val.ToString = "0" Then
+                        value = gps.arrived
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -236,172 +236,172 @@ Partial Module mdReadData
 
                     If i = 8 Then
                         'Ground speed
-                        Val = gps.groundspeed
+                        value = gps.groundspeed
                         ' If the speed text matches none of "Knots", "MPH" or "KmH",
                         ' gps.groundspeed is shown as read, with no conversion.
                         If frmMain.cboGPSspeed.Text = "Knots" Then
-                            Val = FPS_to_KT(Val)
+                            value = FPS_to_KT(value)
                         ElseIf frmMain.cboGPSspeed.Text = "MPH" Then
-                            Val = FPS_to_MPH(Val)
+                            value = FPS_to_MPH(value)
                         ElseIf frmMain.cboGPSspeed.Text = "KmH" Then
-                            Val = FPS_to_KMH(Val)
+                            value = FPS_to_KMH(value)
                         End If
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 9 Then
                         'True heading
-                        Val = gps.true_hdg
-                        Val = Rad_to_Deg(Val)
+                        value = gps.true_hdg
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 10 Then
                         'Magnetic track
-                        Val = gps.mag_track
-                        Val = Rad_to_Deg(Val)
+                        value = gps.mag_track
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 11 Then
                         'True track
-                        Val = gps.true_track
-                        Val = Rad_to_Deg(Val)
+                        value = gps.true_track
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 12 Then
                         'WP distance
-                        Val = gps.distance
+                        value = gps.distance
                         ' "Kilometres" divides the value read by 1000, so 12500 shows as "12.50".
                         ' With any other text except "Miles", the value read is shown undivided.
                         If frmMain.cboGPSdistance.Text = "Kilometres" Then
-                            Val = Val / 1000
+                            value = value / 1000
                         ElseIf frmMain.cboGPSdistance.Text = "Miles" Then
                             ' The Miles branch applies KM_to_MILE to the undivided value and then
                             ' divides by 1000. This gives the same figure as dividing first,
                             ' provided KM_to_MILE only scales its input.
-                            Val = KM_to_MILE(Val) / 1000
+                            value = KM_to_MILE(value) / 1000
                         End If
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 13 Then
                         'WP bearing
-                        Val = gps.bearing
-                        Val = Rad_to_Deg(Val)
+                        value = gps.bearing
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 14 Then
                         'WP true bearing
-                        Val = gps.true_bearing
-                        Val = Rad_to_Deg(Val)
+                        value = gps.true_bearing
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 15 Then
                         'WP cross track
-                        Val = gps.cross_track
+                        value = gps.cross_track
                         ' Cross track uses the same distance unit choice and the same scaling as
                         ' WP distance.
                         If frmMain.cboGPSdistance.Text = "Kilometres" Then
-                            Val = Val / 1000
+                            value = value / 1000
                         ElseIf frmMain.cboGPSdistance.Text = "Miles" Then
-                            Val = KM_to_MILE(Val) / 1000
+                            value = KM_to_MILE(value) / 1000
                         End If
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 16 Then
                         'WP desired track
-                        Val = gps.desired_track
-                        Val = Rad_to_Deg(Val)
+                        value = gps.desired_track
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 17 Then
                         'WP req. heading true
-                        Val = gps.true_required_hdg
-                        Val = Rad_to_Deg(Val)
+                        value = gps.true_required_hdg
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 18 Then
                         'WP vertical speed
-                        Val = gps.vertical_speed
+                        value = gps.vertical_speed
                         ' Only "Feet per second" converts. Any other vertical-speed text shows
                         ' gps.vertical_speed as read.
                         If frmMain.cboGPSvs.Text = "Feet per second" Then
-                            Val = MTR_to_FT(Val)
+                            value = MTR_to_FT(value)
                         End If
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 19 Then
                         'WP track angle error
-                        Val = gps.track_angle_error
-                        Val = Rad_to_Deg(Val)
+                        value = gps.track_angle_error
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 20 Then
                         'WP est. time enroute (h.m.s)
-                        Val = gps.ete
+                        value = gps.ete
                         ' The time rows hand the seconds value to SECS_to_DHMS and show its text
                         ' as given, with no numeric format applied.
-                        aValString = SECS_to_DHMS(Val)
+                        aValString = SECS_to_DHMS(value)
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 21 Then
                         'WP est. time of arrival (h.m.s)
-                        Val = gps.eta
-                        aValString = SECS_to_DHMS(Val)
+                        value = gps.eta
+                        aValString = SECS_to_DHMS(value)
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 22 Then
                         'WP next latitude
-                        Val = gps.next_lat
+                        value = gps.next_lat
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 23 Then
                         'WP next longitude
-                        Val = gps.next_lon
+                        value = gps.next_lon
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 24 Then
                         'WP next altitude
-                        Val = gps.next_alt
+                        value = gps.next_alt
                         ' The next-waypoint altitude follows the altitude box (cboGPSalt).
-                        If frmMain.cboGPSalt.Text = "Feet" Then Val = MTR_to_FT(Val)
+                        If frmMain.cboGPSalt.Text = "Feet" Then value = MTR_to_FT(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 25 Then
                         'WP prev. valid
-                        Val = gps.prev_valid
-                        If Val.ToString = "0" Then
+                        value = gps.prev_valid
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -412,70 +412,70 @@ Partial Module mdReadData
 
                     If i = 26 Then
                         'WP prev. latitude
-                        Val = gps.prev_lat
+                        value = gps.prev_lat
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 27 Then
                         'WP prev. longitude
-                        Val = gps.prev_lon
+                        value = gps.prev_lon
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 28 Then
                         'WP prev. altitude
-                        Val = gps.prev_alt
+                        value = gps.prev_alt
                         ' The previous-waypoint altitude also follows cboGPSalt, matching the
                         ' next-waypoint altitude row.
-                        If frmMain.cboGPSalt.Text = "Feet" Then Val = MTR_to_FT(Val)
+                        If frmMain.cboGPSalt.Text = "Feet" Then value = MTR_to_FT(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 29 Then
                         'WP prev. ETE (h.m.s)
-                        Val = gps.wp_ete
-                        aValString = SECS_to_DHMS(Val)
+                        value = gps.wp_ete
+                        aValString = SECS_to_DHMS(value)
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 30 Then
                         'WP prev. ETA (h.m.s)
-                        Val = gps.wp_eta
-                        aValString = SECS_to_DHMS(Val)
+                        value = gps.wp_eta
+                        aValString = SECS_to_DHMS(value)
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 31 Then
                         'Course to steer
-                        Val = gps.crs_to_steer
-                        Val = Rad_to_Deg(Val)
+                        value = gps.crs_to_steer
+                        value = Rad_to_Deg(value)
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 32 Then
                         'WP index
-                        Val = gps.wp_index
+                        value = gps.wp_index
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 33 Then
                         'WP count
-                        Val = gps.wp_count
+                        value = gps.wp_count
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 34 Then
                         'Active WP locked
-                        Val = gps.wp_locked
-                        If Val.ToString = "0" Then
+                        value = gps.wp_locked
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -486,8 +486,8 @@ Partial Module mdReadData
 
                     If i = 35 Then
                         'Approach loaded
-                        Val = gps.approach_loaded
-                        If Val.ToString = "0" Then
+                        value = gps.approach_loaded
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -498,8 +498,8 @@ Partial Module mdReadData
 
                     If i = 36 Then
                         'Approach active
-                        Val = gps.approach_active
-                        If Val.ToString = "0" Then
+                        value = gps.approach_active
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -510,42 +510,42 @@ Partial Module mdReadData
 
                     If i = 37 Then
                         'Approach mode
-                        Val = gps.approach_mode
+                        value = gps.approach_mode
                         ' Only the codes 0 to 3 set a text for this row; any other leaves it blank.
                         aValString = Nothing
-                        If Val = 0 Then aValString = "none"
-                        If Val = 1 Then aValString = "transition"
-                        If Val = 2 Then aValString = "final"
-                        If Val = 3 Then aValString = "missed"
+                        If value = 0 Then aValString = "none"
+                        If value = 1 Then aValString = "transition"
+                        If value = 2 Then aValString = "final"
+                        If value = 3 Then aValString = "missed"
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 38 Then
                         'Approach WP type
-                        Val = gps.approach_wp_type
+                        value = gps.approach_wp_type
                         aValString = Nothing
                         'Make some guesses as to the coding
-                        If Val = 0 Then aValString = "none"
-                        If Val = 1 Then aValString = "fix"
-                        If Val = 2 Then aValString = "procedure left turn"
-                        If Val = 3 Then aValString = "procedure right turn"
-                        If Val = 4 Then aValString = "dme arc left"
-                        If Val = 5 Then aValString = "dme arc right"
-                        If Val = 6 Then aValString = "holding left"
-                        If Val = 7 Then aValString = "holding right"
-                        If Val = 8 Then aValString = "distance"
-                        If Val = 9 Then aValString = "altitude"
-                        If Val = 10 Then aValString = "manual sequence"
-                        If Val = 11 Then aValString = "vector to final"
+                        If value = 0 Then aValString = "none"
+                        If value = 1 Then aValString = "fix"
+                        If value = 2 Then aValString = "procedure left turn"
+                        If value = 3 Then aValString = "procedure right turn"
+                        If value = 4 Then aValString = "dme arc left"
+                        If value = 5 Then aValString = "dme arc right"
+                        If value = 6 Then aValString = "holding left"
+                        If value = 7 Then aValString = "holding right"
+                        If value = 8 Then aValString = "distance"
+                        If value = 9 Then aValString = "altitude"
+                        If value = 10 Then aValString = "manual sequence"
+                        If value = 11 Then aValString = "vector to final"
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 39 Then
                         'Approach WP is runway
-                        Val = gps.runway
-                        If Val.ToString = "0" Then
+                        value = gps.runway
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -556,55 +556,55 @@ Partial Module mdReadData
 
                     If i = 40 Then
                         'Approach segment
-                        Val = gps.approach_segment
+                        value = gps.approach_segment
                         aValString = Nothing
                         'Make some guesses as to the coding
-                        If Val = 0 Then aValString = "line"
-                        If Val = 1 Then aValString = "arc clockwise"
-                        If Val = 2 Then aValString = "arc anti-clockwise"
+                        If value = 0 Then aValString = "line"
+                        If value = 1 Then aValString = "arc clockwise"
+                        If value = 2 Then aValString = "arc anti-clockwise"
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 41 Then
                         'Approach index
-                        Val = gps.approach_index
+                        value = gps.approach_index
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 42 Then
                         'Approach type
-                        Val = gps.approach_type
+                        value = gps.approach_type
                         'Make some guesses as to the coding
-                        If Val = 0 Then aValString = "none"
-                        If Val = 1 Then aValString = "gps"
-                        If Val = 2 Then aValString = "vor"
-                        If Val = 3 Then aValString = "ndb"
-                        If Val = 4 Then aValString = "ils"
-                        If Val = 5 Then aValString = "localiser"
-                        If Val = 6 Then aValString = "sdf"
-                        If Val = 7 Then aValString = "lda"
-                        If Val = 8 Then aValString = "vor-dme"
-                        If Val = 9 Then aValString = "ndb-dme"
-                        If Val = 10 Then aValString = "rnav"
-                        If Val = 11 Then aValString = "backcourse"
-                        If Val = 12 Then aValString = "tacan"
+                        If value = 0 Then aValString = "none"
+                        If value = 1 Then aValString = "gps"
+                        If value = 2 Then aValString = "vor"
+                        If value = 3 Then aValString = "ndb"
+                        If value = 4 Then aValString = "ils"
+                        If value = 5 Then aValString = "localiser"
+                        If value = 6 Then aValString = "sdf"
+                        If value = 7 Then aValString = "lda"
+                        If value = 8 Then aValString = "vor-dme"
+                        If value = 9 Then aValString = "ndb-dme"
+                        If value = 10 Then aValString = "rnav"
+                        If value = 11 Then aValString = "backcourse"
+                        If value = 12 Then aValString = "tacan"
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 43 Then
                         'Approach transition
-                        Val = gps.transition
+                        value = gps.transition
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 44 Then
                         'Approach final
-                        Val = gps.final
-                        If Val.ToString = "0" Then
+                        value = gps.final
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -615,8 +615,8 @@ Partial Module mdReadData
 
                     If i = 45 Then
                         'Approach missed
-                        Val = gps.missed
-                        If Val.ToString = "0" Then
+                        value = gps.missed
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"
@@ -627,32 +627,32 @@ Partial Module mdReadData
 
                     If i = 46 Then
                         'Timezone deviation
-                        Val = gps.timezone_deviation
+                        value = gps.timezone_deviation
                         ' Timezone deviation is also shown through SECS_to_DHMS, the same way as
                         ' the other time rows.
-                        aValString = SECS_to_DHMS(Val)
+                        aValString = SECS_to_DHMS(value)
                         'Put the return value in the DGV
                         frmMain.dgData.Item(1, i).Value = aValString
                     End If
 
                     If i = 47 Then
                         'Approach WP index
-                        Val = gps.approach_wp_index
+                        value = gps.approach_wp_index
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 48 Then
                         'Approach WP count
-                        Val = gps.approach_count
+                        value = gps.approach_count
                         'Put the return value in the DGV
-                        frmMain.dgData.Item(1, i).Value = Val.ToString("##0.00")
+                        frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
                     End If
 
                     If i = 49 Then
                         'GPS drives Nav1
-                        Val = gps.drives_nav1
-                        If Val.ToString = "0" Then
+                        value = gps.drives_nav1
+                        If value.ToString = "0" Then
                             aValString = "false"
                         Else
                             aValString = "true"

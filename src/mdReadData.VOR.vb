@@ -19,12 +19,12 @@ Partial Module mdReadData
 
         Dim strVal As String
 
-        Dim solve As Boolean
+        Dim redraw As Boolean
 
         ' Static values keep the last unit choices between calls. A redraw happens only when the
         ' beacon list or a unit changes, so an unchanged request leaves the grid untouched.
-        Static solveAlt As String = Nothing
-        Static solveLL As String = Nothing
+        Static prevAlt As String = Nothing
+        Static prevLatLon As String = Nothing
 
         ' The column layout and row count are built only when the grid is not already in this
         ' mode, not on every data update.
@@ -87,13 +87,13 @@ Partial Module mdReadData
                     For I = 0 To rgdata.length - 1
                         .lstVOR.Items.Add(rgdata(I).icao)
                     Next I
-                    solve = True
+                    redraw = True
                 ElseIf Not .lstVOR.Items.Count = rgdata.length Then
                     .lstVOR.Items.Clear()
                     For I = 0 To rgdata.length - 1
                         .lstVOR.Items.Add(rgdata(I).icao)
                     Next I
-                    solve = True
+                    redraw = True
                 Else
 
                     '  ICAO list equal ?
@@ -107,25 +107,25 @@ Partial Module mdReadData
                         ' This is reached only when both lists have equal counts, so every index
                         ' is valid in both lists. Any single mismatch forces a redraw.
                         If Not .lstVOR.Items(I).ToString = .lstComp.Items(I).ToString Then
-                            solve = True
+                            redraw = True
                         End If
                     Next I
                     ' lstComp is only scratch space for this comparison.
                     .lstComp.Items.Clear()
                 End If
 
-                If Not solveAlt = .cboFacAlt.Text Then
-                    solveAlt = .cboFacAlt.Text
-                    solve = True
+                If Not prevAlt = .cboFacAlt.Text Then
+                    prevAlt = .cboFacAlt.Text
+                    redraw = True
                 End If
 
-                If Not solveLL = .cboFacLatLon.Text Then
-                    solveLL = .cboFacLatLon.Text
-                    solve = True
+                If Not prevLatLon = .cboFacLatLon.Text Then
+                    prevLatLon = .cboFacLatLon.Text
+                    redraw = True
                 End If
 
                 '  Populate grid using Latitude/Longitude, Altitude/Meters etc
-                If solve = True Then
+                If redraw = True Then
                     sizeFacGrid(rgdata.length)
                     For I = 0 To rgdata.length - 1
 

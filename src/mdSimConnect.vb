@@ -329,12 +329,12 @@ Module mdSimconnect
                 prev_aircraft = currAircraft
                 ' The cfg file is taken from the same folder as the aircraft path the simulator
                 ' reports.
-                simObjectFolder = IO.Path.GetDirectoryName(currAircraft) & "\aircraft.cfg"
+                aircraftCfgPath = IO.Path.GetDirectoryName(currAircraft) & "\aircraft.cfg"
                 simobjectfile = New Ini
 
                 ' The default 0 is used when the key is missing, and Val also yields 0 for
                 ' non-numeric text.
-                numOfExits = Val(simobjectfile.ReadIniString("exits", "number_of_exits", 0, simObjectFolder))
+                numOfExits = Val(simobjectfile.ReadIniString("exits", "number_of_exits", 0, aircraftCfgPath))
 
             End If
         End If
@@ -645,10 +645,10 @@ Module mdSimconnect
                 End Select
 
             Case P3Data.REQUEST_CABIN
-                Dim caindata As Cabin_Data = CType(data.dwData(0), Cabin_Data)
+                Dim cabindata As Cabin_Data = CType(data.dwData(0), Cabin_Data)
                 Select Case frmMain.cboPage.Text
                     Case "Cabin"
-                        readCabin(caindata)
+                        readCabin(cabindata)
                 End Select
 
             Case P3Data.REQUEST_AIRCRAFT_MISC
@@ -700,12 +700,12 @@ Module mdSimconnect
                 ' ********** Secondary data for scenario state **********
 
             Case P3Data.REQUEST_NAV_LATLONALT_CH1
-                Dim eyeData As Nav1_LatLonAlt_Data = CType(data.dwData(0), Nav1_LatLonAlt_Data)
-                readNav1LatLonAltState(eyeData)
+                Dim nav1data As Nav1_LatLonAlt_Data = CType(data.dwData(0), Nav1_LatLonAlt_Data)
+                readNav1LatLonAltState(nav1data)
 
             Case P3Data.REQUEST_NAV_LATLONALT_CH2
-                Dim eyeData As Nav2_LatLonAlt_Data = CType(data.dwData(0), Nav2_LatLonAlt_Data)
-                readNav2LatLonAltState(eyeData)
+                Dim nav2data As Nav2_LatLonAlt_Data = CType(data.dwData(0), Nav2_LatLonAlt_Data)
+                readNav2LatLonAltState(nav2data)
 
             Case P3Data.REQUEST_CARRIER
                 ' Carrier data is ignored unless the Carrier Operations page is selected.
