@@ -264,7 +264,7 @@ Module mdConversions
         Return press * 25.4
     End Function
 
-    Function INMM_to_INHG(ByVal press As Double)
+    Function MMHG_to_INHG(ByVal press As Double)
         Return press / 25.4
     End Function
 
@@ -522,7 +522,7 @@ Module mdConversions
         Return leapyear_bool
     End Function
 
-    Function zc(ByVal day As Double, ByVal month As Double, ByVal year As Double) As String
+    Function DATE_to_DAY(ByVal day As Double, ByVal month As Double, ByVal year As Double) As String
 
         Dim m_number As Integer = 0
         Dim y_number As Integer = 0
@@ -550,15 +550,15 @@ Module mdConversions
 
         ' "\" is whole-number division, as the formula takes each term rounded down. Its 0
         ' (Saturday) to 6 (Friday) is moved on to NUM_to_DAYS's 1 (Sunday) to 7 (Saturday).
-        zc = NUM_to_DAYS((d_number + (13 * (m_number + 1)) \ 5 + y_number + y_number \ 4 + c_number \ 4 + 5 * c_number + 6) Mod 7 + 1)
+        DATE_to_DAY = NUM_to_DAYS((d_number + (13 * (m_number + 1)) \ 5 + y_number + y_number \ 4 + c_number \ 4 + 5 * c_number + 6) Mod 7 + 1)
 
     End Function
 
 
     ''' <summary>
-    ''' Returns the negation of data, not its absolute value: 5 gives -5 and -5 gives 5.
+    ''' Returns the negation of data: 5 gives -5 and -5 gives 5.
     ''' </summary>
-    Function minusAbs(ByVal data As Double)
+    Function negate(ByVal data As Double)
 
         Return data - (data * 2)
 
@@ -596,7 +596,7 @@ Module mdConversions
         ' For south and west, the degrees are negated first and the minutes then subtracted, so
         ' both parts move away from zero. "W122° 30" gives -122 - 30 / 60 = -122.5.
         If directional_Hemisphere = True Then
-            latlondeg = minusAbs(latlondeg)
+            latlondeg = negate(latlondeg)
             latlondeg = latlondeg - (latlonswc / 60)
         Else
             latlondeg = latlondeg + (latlonswc / 60)

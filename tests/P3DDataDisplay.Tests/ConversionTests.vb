@@ -18,10 +18,10 @@ Public Class ConversionTests
 
     <Fact>
     Public Sub WeekdaysFollowTheCalendar()
-        Assert.Equal("Tuesday", P3DDataDisplay.zc(15, 12, 2026))
-        Assert.Equal("Saturday", P3DDataDisplay.zc(19, 12, 2026))
-        Assert.Equal("Saturday", P3DDataDisplay.zc(15, 3, 2070))
-        Assert.Equal("Monday", P3DDataDisplay.zc(20, 1, 2070))
+        Assert.Equal("Tuesday", P3DDataDisplay.DATE_to_DAY(15, 12, 2026))
+        Assert.Equal("Saturday", P3DDataDisplay.DATE_to_DAY(19, 12, 2026))
+        Assert.Equal("Saturday", P3DDataDisplay.DATE_to_DAY(15, 3, 2070))
+        Assert.Equal("Monday", P3DDataDisplay.DATE_to_DAY(20, 1, 2070))
     End Sub
 
     <Fact>
