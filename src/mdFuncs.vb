@@ -1736,14 +1736,14 @@ Module mdFuncs
 
         For X = 0 To UBound(icaodata)
             If found = 1 Then Exit For
-            currentLine = icaodata(X).ToString
+            currentLine = icaodata(X)
             ' InStr tests for the code anywhere in the line, so the first line containing it
             ' starts the block. Setting found stops the outer loop after that one block is
             ' copied.
             If InStr(currentLine, icaocode) Then
                 found = 1
                 For Y = X To UBound(icaodata)
-                    currentLine = icaodata(Y).ToString
+                    currentLine = icaodata(Y)
                     ' The block copied runs from the matching line up to and including the first
                     ' line that contains "</icao>". ReDim Preserve grows arptdata by one line at a
                     ' time.
@@ -1760,37 +1760,37 @@ Module mdFuncs
             ' anywhere is read. When several lines match, the later one overwrites the earlier
             ' value.
             If InStr(LCase(arptdata(X)), "icaoname") Then
-                ICAOName = stripXML(arptdata(X).ToString)
+                ICAOName = stripXML(arptdata(X))
             End If
             If InStr(LCase(arptdata(X)), "country") Then
-                Country = stripXML(arptdata(X).ToString)
+                Country = stripXML(arptdata(X))
             End If
             If InStr(LCase(arptdata(X)), "state") Then
-                State = stripXML(arptdata(X).ToString)
+                State = stripXML(arptdata(X))
             End If
             If InStr(LCase(arptdata(X)), "city") Then
-                City = stripXML(arptdata(X).ToString)
+                City = stripXML(arptdata(X))
             End If
             If InStr(LCase(arptdata(X)), "runway id") Then
-                frmMain.cboFacRwy.Items.Add(stripXMLID(arptdata(X).ToString))
+                frmMain.cboFacRwy.Items.Add(stripXMLID(arptdata(X)))
             End If
             If InStr(LCase(arptdata(X)), "file") Then
-                frmMain.lblBGL.Text = "Found in " + stripXML(arptdata(X).ToString)
+                frmMain.lblBGL.Text = "Found in " + stripXML(arptdata(X))
             End If
             If InStr(LCase(arptdata(X)), "<latitude>") Then
-                Latitude = stripXML(arptdata(X).ToString)
+                Latitude = stripXML(arptdata(X))
                 If frmMain.cboFacLatLon.Text = "Deg-Min" Then
                     Latitude = convLatLonDecToNative(Latitude, hemi_lat)
                 End If
             End If
             If InStr(LCase(arptdata(X)), "<longitude>") Then
-                Longitude = stripXML(arptdata(X).ToString)
+                Longitude = stripXML(arptdata(X))
                 If frmMain.cboFacLatLon.Text = "Deg-Min" Then
                     Longitude = convLatLonDecToNative(Longitude, hemi_lon)
                 End If
             End If
             If InStr(LCase(arptdata(X)), "<altitude>") Then
-                Altitude = stripXML(arptdata(X).ToString)
+                Altitude = stripXML(arptdata(X))
                 If frmMain.cboFacAlt.Text = "Metres" Then
                     Altitude = FT_to_MTR(Altitude)
                     Altitude = Left(Altitude, 5)
@@ -1799,13 +1799,13 @@ Module mdFuncs
                 ' characters and others keep 4. Example: "356.12" becomes "356.1" and "56.789"
                 ' becomes "56.7".
                 If Altitude > 100 Then
-                    Altitude = Left(Altitude.ToString, 5)
+                    Altitude = Left(Altitude, 5)
                 Else
-                    Altitude = Left(Altitude.ToString, 4)
+                    Altitude = Left(Altitude, 4)
                 End If
             End If
             If InStr(LCase(arptdata(X)), "magvar") Then
-                MagVar = stripXML(arptdata(X).ToString)
+                MagVar = stripXML(arptdata(X))
             End If
         Next X
         ' In Visual Basic, comparing a String with = Nothing is also True for an empty string, so
@@ -1842,15 +1842,15 @@ Module mdFuncs
             ' This is a prefix match on the id, so the first runway whose id starts with rwy is
             ' the one read. inRunway stays 1 from that line until the first "</runway>" after it
             ' ends the loop.
-            If InStr(LCase(arptdata(X).ToString), "runway id=" + """" + rwy) Then
+            If InStr(LCase(arptdata(X)), "runway id=" + """" + rwy) Then
                 inRunway = 1
             End If
             If inRunway = 1 Then
-                If InStr(LCase(arptdata(X).ToString), "</runway>") Then
+                If InStr(LCase(arptdata(X)), "</runway>") Then
                     Exit For
                 End If
-                If InStr(LCase(arptdata(X).ToString), "ilsfreq") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "ilsfreq") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstILS.Items.Add("Freq: " & currentLine)
                     ' An empty ILS frequency sets noIls, and after the loop the ILS list is
                     ' replaced with a single "None".
@@ -1858,90 +1858,90 @@ Module mdFuncs
                         noIls = 1
                     End If
                 End If
-                If InStr(LCase(arptdata(X).ToString), "ilshdg") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "ilshdg") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstILS.Items.Add("Hdg: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "ilsid") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "ilsid") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstILS.Items.Add("ID: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "ilsslope") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "ilsslope") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstILS.Items.Add("Slope: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "ilsname") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "ilsname") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstILS.Items.Add("Name: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<lat>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<lat>") Then
+                    currentLine = stripXML(arptdata(X))
                     If frmMain.cboFacLatLon.Text = "Deg-Min" Then
                         currentLine = convLatLonDecToNative(currentLine, hemi_lat)
                     End If
                     frmMain.lstILS.Items.Add("Latitude: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<lon>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<lon>") Then
+                    currentLine = stripXML(arptdata(X))
                     If frmMain.cboFacLatLon.Text = "Deg-Min" Then
                         currentLine = convLatLonDecToNative(currentLine, hemi_lon)
                     End If
                     frmMain.lstILS.Items.Add("Longitude: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<def>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<def>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstRwy.Items.Add("Surface: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<fsstartlat>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<fsstartlat>") Then
+                    currentLine = stripXML(arptdata(X))
                     If frmMain.cboFacLatLon.Text = "Deg-Min" Then
                         currentLine = convLatLonDecToNative(currentLine, hemi_lat)
                     End If
                     frmMain.lstRwy.Items.Add("Threshold latitude: " & currentLine)
                     Threshold1 = "Threshold latitude: " & currentLine
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<fsstartlon>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<fsstartlon>") Then
+                    currentLine = stripXML(arptdata(X))
                     If frmMain.cboFacLatLon.Text = "Deg-Min" Then
                         currentLine = convLatLonDecToNative(currentLine, hemi_lon)
                     End If
                     frmMain.lstRwy.Items.Add("Threshold longitude: " & currentLine)
                     Threshold2 = "Threshold longtitude: " & currentLine
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<touchdown>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<touchdown>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstRwy.Items.Add("Touchdown marks: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<thresholdoffset>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<thresholdoffset>") Then
+                    currentLine = stripXML(arptdata(X))
                     If frmMain.cboFacAlt.Text = "Metres" Then
                         currentLine = FT_to_MTR(currentLine)
                         currentLine = Left(currentLine, 5)
                     End If
                     frmMain.lstRwy.Items.Add("Threshold offset: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<patterntakeoff>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<patterntakeoff>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstRwy.Items.Add("Pattern takeoff: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<patternlanding>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<patternlanding>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstRwy.Items.Add("Pattern landing: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<patternaltitude>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<patternaltitude>") Then
+                    currentLine = stripXML(arptdata(X))
                     If frmMain.cboFacAlt.Text = "Metres" Then
                         currentLine = FT_to_MTR(currentLine)
                         currentLine = Left(currentLine, 5)
                     End If
                     frmMain.lstRwy.Items.Add("Pattern altitude: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<approachlights>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<approachlights>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("Approach lights: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<edgelights>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<edgelights>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("Edge lights: " & currentLine)
                     ' Edge and centre lights each add 1 when their value is "none". Both together
                     ' (lights = 2) replace the lights list with "None" after the loop.
@@ -1949,31 +1949,31 @@ Module mdFuncs
                         lights += 1
                     End If
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<centerlights>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<centerlights>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("Centre lights: " & currentLine)
                     If LCase(currentLine) = "none" Then
                         lights += 1
                     End If
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<centerred>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<centerred>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("Centre Red: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<endlights>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<endlights>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("Endlights lights: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<reil>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<reil>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("REIL: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<strobes>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<strobes>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("No. of strobes: " & currentLine)
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<leftvasi>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<leftvasi>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("VASI left: " & currentLine)
                     If LCase(currentLine) <> "none" Then
                         vasi_l = 1
@@ -1983,8 +1983,8 @@ Module mdFuncs
                 ' other than "none". The detail lines must therefore come after that line in the
                 ' block; the right side follows the same rule.
                 If vasi_l = 1 Then
-                    If InStr(LCase(arptdata(X).ToString), "<leftvasibiasx>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<leftvasibiasx>") Then
+                        currentLine = stripXML(arptdata(X))
                         ' When metres are chosen, the distance is converted with FT_to_MTR and cut
                         ' to 5 characters, as the altitude is in findAirportData.
                         If frmMain.cboFacAlt.Text = "Metres" Then
@@ -1993,72 +1993,72 @@ Module mdFuncs
                         End If
                         frmMain.lstLights.Items.Add("VASI left offset X: " & currentLine)
                     End If
-                    If InStr(LCase(arptdata(X).ToString), "<leftvasibiasz>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<leftvasibiasz>") Then
+                        currentLine = stripXML(arptdata(X))
                         If frmMain.cboFacAlt.Text = "Metres" Then
                             currentLine = FT_to_MTR(currentLine)
                             currentLine = Left(currentLine, 5)
                         End If
                         frmMain.lstLights.Items.Add("VASI left offset Z: " & currentLine)
                     End If
-                    If InStr(LCase(arptdata(X).ToString), "<leftvasispacing>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<leftvasispacing>") Then
+                        currentLine = stripXML(arptdata(X))
                         If frmMain.cboFacAlt.Text = "Metres" Then
                             currentLine = FT_to_MTR(currentLine)
                             currentLine = Left(currentLine, 5)
                         End If
                         frmMain.lstLights.Items.Add("VASI left spacing: " & currentLine)
                     End If
-                    If InStr(LCase(arptdata(X).ToString), "<leftvasipitch>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<leftvasipitch>") Then
+                        currentLine = stripXML(arptdata(X))
                         frmMain.lstLights.Items.Add("VASI left pitch: " & currentLine)
                     End If
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<rightvasi>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<rightvasi>") Then
+                    currentLine = stripXML(arptdata(X))
                     frmMain.lstLights.Items.Add("VASI right: " & currentLine)
                     If LCase(currentLine) <> "none" Then
                         vasi_r = 1
                     End If
                 End If
                 If vasi_r = 1 Then
-                    If InStr(LCase(arptdata(X).ToString), "<rightvasibiasx>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<rightvasibiasx>") Then
+                        currentLine = stripXML(arptdata(X))
                         If frmMain.cboFacAlt.Text = "Metres" Then
                             currentLine = FT_to_MTR(currentLine)
                             currentLine = Left(currentLine, 5)
                         End If
                         frmMain.lstLights.Items.Add("VASI right offset X: " & currentLine)
                     End If
-                    If InStr(LCase(arptdata(X).ToString), "<rightvasibiasz>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<rightvasibiasz>") Then
+                        currentLine = stripXML(arptdata(X))
                         If frmMain.cboFacAlt.Text = "Metres" Then
                             currentLine = FT_to_MTR(currentLine)
                             currentLine = Left(currentLine, 5)
                         End If
                         frmMain.lstLights.Items.Add("VASI right offset Z: " & currentLine)
                     End If
-                    If InStr(LCase(arptdata(X).ToString), "<rightvasispacing>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<rightvasispacing>") Then
+                        currentLine = stripXML(arptdata(X))
                         If frmMain.cboFacAlt.Text = "Metres" Then
                             currentLine = FT_to_MTR(currentLine)
                             currentLine = Left(currentLine, 5)
                         End If
                         frmMain.lstLights.Items.Add("VASI right spacing: " & currentLine)
                     End If
-                    If InStr(LCase(arptdata(X).ToString), "<rightvasipitch>") Then
-                        currentLine = stripXML(arptdata(X).ToString)
+                    If InStr(LCase(arptdata(X)), "<rightvasipitch>") Then
+                        currentLine = stripXML(arptdata(X))
                         frmMain.lstLights.Items.Add("VASI right pitch: " & currentLine)
                     End If
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<closedlanding>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<closedlanding>") Then
+                    currentLine = stripXML(arptdata(X))
                     If LCase(currentLine) = "true" Then
                         closed = 1
                     End If
                 End If
-                If InStr(LCase(arptdata(X).ToString), "<closedtakeoff>") Then
-                    currentLine = stripXML(arptdata(X).ToString)
+                If InStr(LCase(arptdata(X)), "<closedtakeoff>") Then
+                    currentLine = stripXML(arptdata(X))
                     If LCase(currentLine) = "true" Then
                         closed = 1
                     End If

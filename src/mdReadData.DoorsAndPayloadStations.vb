@@ -103,7 +103,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 1 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -112,7 +112,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 2 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -121,7 +121,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 3 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -130,7 +130,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 4 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -139,7 +139,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 5 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -148,7 +148,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 6 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -157,7 +157,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 7 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -166,7 +166,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 8 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -175,7 +175,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 9 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -184,7 +184,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 10 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -193,7 +193,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 11 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -202,7 +202,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 12 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -211,7 +211,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 13 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -220,7 +220,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 14 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -229,7 +229,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 15 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -238,7 +238,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 16 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -247,7 +247,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 17 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -256,7 +256,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 18 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -265,7 +265,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
             If count = 19 Then
                 frmData.dgAddData(0, count).Value = count.ToString
@@ -274,7 +274,7 @@ Partial Module mdReadData
                 Else
                     frmData.dgAddData(1, count).Value = "Open"
                 End If
-                frmData.dgAddData(2, count).Value = exitTypes(count).ToString
+                frmData.dgAddData(2, count).Value = exitTypes(count)
             End If
         Next
 

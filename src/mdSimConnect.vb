@@ -34,7 +34,7 @@ Module mdSimconnect
     Friend Sub p3d_simconnect_OnRecvOpen(ByVal sender As SimConnect, ByVal data As SIMCONNECT_RECV_OPEN)
         Dim checkValue As String = Nothing
 
-        sAppName = data.szApplicationName.ToString
+        sAppName = data.szApplicationName
         iAppVersionMajor = data.dwApplicationVersionMajor
         iAppVersionMinor = data.dwApplicationVersionMinor
         iSimConnectVersionMajor = data.dwSimConnectVersionMajor
@@ -44,12 +44,10 @@ Module mdSimconnect
         activeVersion = My.Computer.Registry.GetValue(checkValue, "SetupPath", Nothing)
 
         If My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "\makerwys.exe") Then
-            checkValue = Version.Parse(FileVersionInfo.GetVersionInfo("makerwys.exe").FileVersion).ToString
-
             ' Below 5.13.1 the runway database is not loaded, and Update Database stays disabled
             ' for this session. Versions compare part by part, so 5.14 and 6.0 pass and 5.12.10
             ' does not.
-            If Version.Parse(checkValue) < New Version(5, 13, 1) Then
+            If Version.Parse(FileVersionInfo.GetVersionInfo("makerwys.exe").FileVersion) < New Version(5, 13, 1) Then
                 checkValue = "Makerwys.exe detected but its version is incorrect." & vbNewLine
                 checkValue = checkValue & "Please download version 5.13 or above from fsuipc.com."
 
@@ -359,13 +357,13 @@ Module mdSimconnect
                 eng_type = acdata.eng_type
 
                 frmMain.Text = "P3D Data Display " & ver
-                frmMain.lblSimObject.Text = "SimObject: " & acdata.title.ToString()
+                frmMain.lblSimObject.Text = "SimObject: " & acdata.title
 
                 ' When a different aircraft is loaded, the grid is emptied, pageLoad is set to -1
                 ' and frmData is closed. Rows from the previous aircraft are not mixed with the
                 ' new one.
-                If prevObject <> acdata.title.ToString Then
-                    prevObject = acdata.title.ToString
+                If prevObject <> acdata.title Then
+                    prevObject = acdata.title
                     frmMain.dgData.Rows.Clear()
                     pageLoad = -1
                     frmData.Close()
