@@ -413,7 +413,7 @@ Partial Module mdReadData
                     ' The match is exact and case-sensitive. Any other non-empty unit text shows
                     ' uc.hydpress unconverted, so only "Psi" gets PSF_to_PSI.
                     If frmMain.cboUCPressure.Text = "Psi" Then
-                        Value = CDbl(PSF_to_PSI(Value))
+                        Value = PSF_to_PSI(Value)
                     End If
                     frmMain.dgData.Item(1, i).Value = Value.ToString("##0.00")
                 End If

@@ -42,7 +42,7 @@ Partial Module mdReadData
             ' Row 0, the grid's new row, serves as the template, so length clones give one row per
             ' facility, with the new row left below them. For example, 5 beacons give 5 clones.
             ' With an empty array the loop does not run.
-            For n = 0 To CInt(rgdata.length - 1)
+            For n = 0 To rgdata.length - 1
                 Dim SampleRow As DataGridViewRow = CType(frmMain.dgFacilities.Rows(0).Clone(), DataGridViewRow)
                 frmMain.dgFacilities.Rows.Add(SampleRow)
             Next
@@ -60,21 +60,21 @@ Partial Module mdReadData
             ' lstTacan holds the ICAO names last written to the grid. The grid is rewritten only
             ' when the count, the names in order, or a unit choice changes.
             If frmMain.lstTacan.Items.Count = 0 Then
-                For n = 0 To CInt(rgdata.length - 1)
+                For n = 0 To rgdata.length - 1
                     frmMain.lstTacan.Items.Add(rgdata(n).icao)
                 Next
                 lstchanged = True
             Else
                 If frmMain.lstTacan.Items.Count <> rgdata.length Then
                     frmMain.lstTacan.Items.Clear()
-                    For n = 0 To CInt(rgdata.length - 1)
+                    For n = 0 To rgdata.length - 1
                         frmMain.lstTacan.Items.Add(rgdata(n).icao)
                     Next
                     lstchanged = True
                 Else
                     'dataGrid and lst names match ?
                     frmMain.lstComp.Items.Clear()
-                    For n = 0 To CInt(rgdata.length - 1)
+                    For n = 0 To rgdata.length - 1
                         frmMain.lstComp.Items.Add(rgdata(n).icao)
                     Next
                     For n = 0 To frmMain.lstTacan.Items.Count - 1
@@ -97,7 +97,7 @@ Partial Module mdReadData
             ' magvar and channel for the same ICAO.
             If lstchanged = True Then
                 sizeFacGrid(rgdata.length)
-                For n = 0 To CInt(rgdata.length - 1)
+                For n = 0 To rgdata.length - 1
                     frmMain.dgFacilities.Rows(n).Cells(0).Value = rgdata(n).icao.ToString
                     If frmMain.cboFacLatLon.Text = "Decimal" Then
                         frmMain.dgFacilities.Rows(n).Cells(1).Value = rgdata(n).latitude.ToString
