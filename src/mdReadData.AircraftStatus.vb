@@ -4,7 +4,7 @@ Imports LockheedMartin.Prepar3D.SimConnect
 Partial Module mdReadData
 
     'Update Aircraft Status
-    Sub readAircraftStatus(ByVal s1 As mdStruct.Aircraft_Data)
+    Sub readAircraftStatus(ByVal aircraft As mdStruct.Aircraft_Data)
         ' These temporaries are shared by every row. Each branch assigns them before use, so no
         ' value carries over from another row.
         Dim tmp_Unit As Double = 0
@@ -84,13 +84,13 @@ Partial Module mdReadData
             For i = 0 To nAircraftStatusItems - 1
                 ' In a single-line If, the statement after the colon is still part of the Then
                 ' clause. Both the assignment and the cell write run only for the matching index.
-                If i = 0 Then tmp_CellData = s1.atc_airline : frmMain.dgData(1, i).Value = tmp_CellData
-                If i = 1 Then tmp_CellData = s1.atc_flight_number : frmMain.dgData(1, i).Value = tmp_CellData
-                If i = 2 Then tmp_CellData = s1.atc_id : frmMain.dgData(1, i).Value = tmp_CellData
-                If i = 3 Then tmp_CellData = s1.atc_model : frmMain.dgData(1, i).Value = tmp_CellData
-                If i = 4 Then tmp_CellData = s1.atc_type : frmMain.dgData(1, i).Value = tmp_CellData
+                If i = 0 Then tmp_CellData = aircraft.atc_airline : frmMain.dgData(1, i).Value = tmp_CellData
+                If i = 1 Then tmp_CellData = aircraft.atc_flight_number : frmMain.dgData(1, i).Value = tmp_CellData
+                If i = 2 Then tmp_CellData = aircraft.atc_id : frmMain.dgData(1, i).Value = tmp_CellData
+                If i = 3 Then tmp_CellData = aircraft.atc_model : frmMain.dgData(1, i).Value = tmp_CellData
+                If i = 4 Then tmp_CellData = aircraft.atc_type : frmMain.dgData(1, i).Value = tmp_CellData
                 If i = 5 Then
-                    tmp_Unit = s1.ias
+                    tmp_Unit = aircraft.ias
                     ' Any speed unit text other than exactly "MPH" leaves the value in knots.
                     If frmMain.cboSpeedValue.Text = "MPH" Then
                         tmp_Unit = KT_to_MPH(tmp_Unit)
@@ -101,14 +101,14 @@ Partial Module mdReadData
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("###0.00")
                 End If
                 If i = 6 Then
-                    tmp_Unit = s1.tas
+                    tmp_Unit = aircraft.tas
                     If frmMain.cboSpeedValue.Text = "MPH" Then
                         tmp_Unit = KT_to_MPH(tmp_Unit)
                     End If
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("###0.00")
                 End If
                 If i = 7 Then
-                    tmp_Unit = s1.altitude
+                    tmp_Unit = aircraft.altitude
                     ' Any text other than exactly "Metres" shows the raw altitude in feet.
                     If frmMain.cboAltitude.Text = "Metres" Then
                         tmp_Unit = FT_to_MTR(tmp_Unit)
@@ -116,29 +116,29 @@ Partial Module mdReadData
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#####0.00")
                 End If
                 If i = 8 Then
-                    tmp_Unit = s1.altitudeAboveGnd
+                    tmp_Unit = aircraft.altitudeAboveGnd
                     If frmMain.cboAltitude.Text = "Metres" Then
                         tmp_Unit = FT_to_MTR(tmp_Unit)
                     End If
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#####0.00")
                 End If
                 If i = 9 Then
-                    tmp_Unit = s1.altIndicated
+                    tmp_Unit = aircraft.altIndicated
                     If frmMain.cboAltitude.Text = "Metres" Then
                         tmp_Unit = FT_to_MTR(tmp_Unit)
                     End If
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#####0.00")
                 End If
                 If i = 10 Then
-                    tmp_Unit = s1.incAlpha
+                    tmp_Unit = aircraft.incAlpha
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("##0.00")
                 End If
                 If i = 11 Then
-                    tmp_Unit = s1.bank
+                    tmp_Unit = aircraft.bank
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("##0.00")
                 End If
                 If i = 12 Then
-                    tmp_Unit = s1.barometer
+                    tmp_Unit = aircraft.barometer
                     ' Any text other than exactly "Mb" shows the raw barometer value unconverted.
                     If frmMain.cboBaro.Text = "Mb" Then
                         tmp_Unit = HG_to_MB(tmp_Unit)
@@ -148,107 +148,107 @@ Partial Module mdReadData
                 If i = 13 Then
                     ' An eng_type outside 0 to 5 writes nothing, so the cell keeps whatever the
                     ' previous update left there.
-                    If s1.eng_type = 0 Then frmMain.dgData(1, i).Value = "Reciprocating"
-                    If s1.eng_type = 1 Then frmMain.dgData(1, i).Value = "Jet"
-                    If s1.eng_type = 2 Then frmMain.dgData(1, i).Value = "None"
-                    If s1.eng_type = 3 Then frmMain.dgData(1, i).Value = "Helicopter"
-                    If s1.eng_type = 4 Then frmMain.dgData(1, i).Value = "Unsupported"
-                    If s1.eng_type = 5 Then frmMain.dgData(1, i).Value = "Turboprop"
+                    If aircraft.eng_type = 0 Then frmMain.dgData(1, i).Value = "Reciprocating"
+                    If aircraft.eng_type = 1 Then frmMain.dgData(1, i).Value = "Jet"
+                    If aircraft.eng_type = 2 Then frmMain.dgData(1, i).Value = "None"
+                    If aircraft.eng_type = 3 Then frmMain.dgData(1, i).Value = "Helicopter"
+                    If aircraft.eng_type = 4 Then frmMain.dgData(1, i).Value = "Unsupported"
+                    If aircraft.eng_type = 5 Then frmMain.dgData(1, i).Value = "Turboprop"
                 End If
                 If i = 14 Then
-                    tmp_Unit = s1.gyroDrift
+                    tmp_Unit = aircraft.gyroDrift
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#0.00")
                 End If
                 If i = 15 Then
-                    tmp_Unit = s1.hdgDelta
+                    tmp_Unit = aircraft.hdgDelta
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#0.00")
                 End If
                 If i = 16 Then
-                    tmp_Unit = s1.hdgGyro
+                    tmp_Unit = aircraft.hdgGyro
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#0.00")
                 End If
                 If i = 17 Then
-                    tmp_Unit = s1.hdgMag
+                    tmp_Unit = aircraft.hdgMag
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#0.00")
                 End If
                 If i = 18 Then
-                    tmp_Unit = s1.hdgTrue
+                    tmp_Unit = aircraft.hdgTrue
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("#0.00")
                 End If
                 If i = 19 Then
                     'might be a string if deg-min
                     If (LCase(frmMain.cboStatusLatLon.Text) = "deg-min") Then
-                        frmMain.dgData(1, i).Value = convLatLonDecToNative(s1.latitude, hemi_lat)
+                        frmMain.dgData(1, i).Value = convLatLonDecToNative(aircraft.latitude, hemi_lat)
                     Else
                         ' Without deg-min, the raw Double is shown in its default format, with no
                         ' fixed number of decimals.
-                        frmMain.dgData(1, i).Value = s1.latitude.ToString
+                        frmMain.dgData(1, i).Value = aircraft.latitude.ToString
                     End If
                 End If
                 If i = 20 Then
                     If (LCase(frmMain.cboStatusLatLon.Text) = "deg-min") Then
-                        frmMain.dgData(1, i).Value = convLatLonDecToNative(s1.longitude, hemi_lon)
+                        frmMain.dgData(1, i).Value = convLatLonDecToNative(aircraft.longitude, hemi_lon)
                     Else
-                        frmMain.dgData(1, i).Value = s1.longitude.ToString
+                        frmMain.dgData(1, i).Value = aircraft.longitude.ToString
                     End If
                 End If
                 If i = 21 Then
-                    tmp_Unit = s1.mach
+                    tmp_Unit = aircraft.mach
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("0.00")
                 End If
                 If i = 22 Then
-                    tmp_Unit = s1.onGnd
+                    tmp_Unit = aircraft.onGnd
                     ' tmp_Unit is a Double, so only an exact zero prints "0". Any other value,
                     ' fractional or negative, shows "true".
                     If tmp_Unit.ToString = "0" Then tmp_CellData = "false" Else tmp_CellData = "true"
                     frmMain.dgData(1, i).Value = tmp_CellData
                 End If
                 If i = 23 Then
-                    tmp_Unit = s1.overspeed
+                    tmp_Unit = aircraft.overspeed
                     ' Same zero test as the flags above: any nonzero value reads "active".
                     If tmp_Unit.ToString = "0" Then tmp_CellData = "no" Else tmp_CellData = "active"
                     frmMain.dgData(1, i).Value = tmp_CellData
                 End If
                 If i = 24 Then
-                    tmp_Unit = s1.pitch
+                    tmp_Unit = aircraft.pitch
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("##0.00")
                 End If
                 If i = 25 Then
-                    tmp_Unit = s1.radarAlt
+                    tmp_Unit = aircraft.radarAlt
                     If frmMain.cboAltitude.Text = "Metres" Then
                         tmp_Unit = FT_to_MTR(tmp_Unit)
                     End If
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("####0.00")
                 End If
                 If i = 26 Then
-                    tmp_Unit = s1.incBeta
+                    tmp_Unit = aircraft.incBeta
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("##0.00")
                 End If
                 If i = 27 Then
-                    tmp_Unit = s1.smoke_available
+                    tmp_Unit = aircraft.smoke_available
                     If tmp_Unit.ToString = "0" Then tmp_CellData = "false" Else tmp_CellData = "true"
                     frmMain.dgData(1, i).Value = tmp_CellData
                 End If
                 If i = 28 Then
-                    tmp_Unit = s1.smoke_enabled
+                    tmp_Unit = aircraft.smoke_enabled
                     If tmp_Unit.ToString = "0" Then tmp_CellData = "false" Else tmp_CellData = "true"
                     frmMain.dgData(1, i).Value = tmp_CellData
                 End If
                 If i = 29 Then
-                    tmp_Unit = s1.stall
+                    tmp_Unit = aircraft.stall
                     If tmp_Unit.ToString = "0" Then tmp_CellData = "false" Else tmp_CellData = "true"
                     frmMain.dgData(1, i).Value = tmp_CellData
                 End If
                 If i = 30 Then
-                    tmp_Unit = s1.vaccuum
+                    tmp_Unit = aircraft.vaccuum
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("##0.00")
                 End If
                 If i = 31 Then
-                    tmp_Unit = Rad_to_Deg(s1.turnIndRate)
+                    tmp_Unit = Rad_to_Deg(aircraft.turnIndRate)
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("##0.00")
                 End If
                 If i = 32 Then
-                    tmp_Unit = s1.verticalSpeed
+                    tmp_Unit = aircraft.verticalSpeed
                     ' Vertical speed follows the altitude unit list, not the speed list, and only
                     ' the distance part is converted.
                     If frmMain.cboAltitude.Text = "Metres" Then
@@ -257,7 +257,7 @@ Partial Module mdReadData
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("####0.00")
                 End If
                 If i = 33 Then
-                    tmp_Unit = s1.wiskey
+                    tmp_Unit = aircraft.wiskey
                     frmMain.dgData(1, i).Value = tmp_Unit.ToString("##0.00")
                 End If
             Next i

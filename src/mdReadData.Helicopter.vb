@@ -9,7 +9,7 @@ Partial Module mdReadData
     ''' </summary>
     Public Sub readHelicopter(ByVal heli As Heli_Data)
         Dim n As Integer
-        Dim i As Double
+        Dim value As Double
         ' s is always assigned before each use in the on/off and yes/no rows.
         Dim s As String = Nothing
         ' This is set before the engine check so both branches leave the headers visible.
@@ -110,182 +110,182 @@ Partial Module mdReadData
             ' n is both the grid row and the selector for which heli field is shown on that row.
             For n = 0 To (nHeliItems - 1)
                 If n = 0 Then
-                    i = heli.collective_pos
+                    value = heli.collective_pos
                     ' The format "##0.00" always gives two decimals and never drops integer
                     ' digits, so 0.5 shows "0.50" and 1234.567 shows "1234.57".
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 1 Then
-                    i = heli.disc_bank_angle_main
+                    value = heli.disc_bank_angle_main
                     ' Angles are converted only when the choice reads exactly "degrees". Any other
                     ' choice shows the value as received.
-                    If (frmMain.cboHeliangles.Text = ("degrees")) Then i = Rad_to_Deg(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    If (frmMain.cboHeliangles.Text = ("degrees")) Then value = Rad_to_Deg(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 2 Then
-                    i = heli.disc_bank_angle_tail
-                    If (frmMain.cboHeliangles.Text = ("degrees")) Then i = Rad_to_Deg(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_bank_angle_tail
+                    If (frmMain.cboHeliangles.Text = ("degrees")) Then value = Rad_to_Deg(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 3 Then
                     ' Percent fields arrive as fractions, so 0.25 becomes 25 and shows "25.00".
-                    i = heli.disc_bank_angle_main_pct * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_bank_angle_main_pct * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 4 Then
-                    i = heli.disc_bank_angle_tail_pct * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_bank_angle_tail_pct * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 5 Then
-                    i = heli.disc_coning_main_pct * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_coning_main_pct * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 6 Then
-                    i = heli.disc_coning_tail_pct * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_coning_tail_pct * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 7 Then
-                    i = heli.disc_pitch_angle_main
-                    If (frmMain.cboHeliangles.Text = ("degrees")) Then i = Rad_to_Deg(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_pitch_angle_main
+                    If (frmMain.cboHeliangles.Text = ("degrees")) Then value = Rad_to_Deg(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 8 Then
-                    i = heli.disc_pitch_angle_tail
-                    If (frmMain.cboHeliangles.Text = ("degrees")) Then i = Rad_to_Deg(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_pitch_angle_tail
+                    If (frmMain.cboHeliangles.Text = ("degrees")) Then value = Rad_to_Deg(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 9 Then
 
 
-                    i = heli.disc_pitch_angle_main_pct * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_pitch_angle_main_pct * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 10 Then
-                    i = heli.disc_pitch_angle_tail_pct * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.disc_pitch_angle_tail_pct * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 11 Then
-                    i = heli.electrical_load
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.electrical_load
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 12 Then
-                    i = heli.fuel_pressure
+                    value = heli.fuel_pressure
                     ' Fuel pressure is converted only for "Psf". Any other pressure choice shows
                     ' the value as received.
-                    If (frmMain.cboHeliPressure.Text = ("Psf")) Then i = PSI_to_PSF(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    If (frmMain.cboHeliPressure.Text = ("Psf")) Then value = PSI_to_PSF(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 13 Then
-                    i = heli.rotor_rpm_main
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.rotor_rpm_main
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 14 Then
-                    i = heli.rotor_rpm_tail
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.rotor_rpm_tail
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 15 Then
-                    i = heli.torque_main
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.torque_main
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 16 Then
-                    i = heli.torque_tail
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.torque_tail
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 17 Then
-                    i = heli.transmission_pressure
-                    If (frmMain.cboHeliPressure.Text = ("Psf")) Then i = PSI_to_PSF(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.transmission_pressure
+                    If (frmMain.cboHeliPressure.Text = ("Psf")) Then value = PSI_to_PSF(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 18 Then
-                    i = heli.transmission_temperature
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.transmission_temperature
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 19 Then
-                    i = heli.turbine_temperature
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.turbine_temperature
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 20 Then
                     ' The cable count is a plain number shown with the same two-decimal format, so
                     ' 2 appears as "2.00".
-                    i = heli.sling_cables
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.sling_cables
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 21 Then
                     ' The handle position is scaled by 100 like the percent fields, so 0.4 shows
                     ' "40.00".
-                    i = heli.rotor_handle_pos * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.rotor_handle_pos * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 22 Then
-                    i = heli.rotor_brake_active
+                    value = heli.rotor_brake_active
                     ' Only an exact zero shows "no". Any other reading, fractional or negative,
                     ' shows "yes".
-                    If (i.ToString = ("0")) Then s = ("no") Else s = ("yes")
+                    If (value.ToString = ("0")) Then s = ("no") Else s = ("yes")
                     frmMain.dgData.Item(1, n).Value = s
                 End If
                 If n = 23 Then
-                    i = heli.chip_detected
-                    If (i.ToString = ("0")) Then s = ("no") Else s = ("yes")
+                    value = heli.chip_detected
+                    If (value.ToString = ("0")) Then s = ("no") Else s = ("yes")
                     frmMain.dgData.Item(1, n).Value = s
                 End If
                 If n = 24 Then
-                    i = heli.rotor_clutch_switch
-                    If (i.ToString = ("0")) Then s = ("off") Else s = ("on")
+                    value = heli.rotor_clutch_switch
+                    If (value.ToString = ("0")) Then s = ("off") Else s = ("on")
                     frmMain.dgData.Item(1, n).Value = s
                 End If
                 If n = 25 Then
-                    i = heli.rotor_clutch_active
-                    If (i.ToString = ("0")) Then s = ("no") Else s = ("yes")
+                    value = heli.rotor_clutch_active
+                    If (value.ToString = ("0")) Then s = ("no") Else s = ("yes")
                     frmMain.dgData.Item(1, n).Value = s
                 End If
                 If n = 26 Then
-                    i = heli.governer_switch
-                    If (i.ToString = ("0")) Then s = ("off") Else s = ("on")
+                    value = heli.governer_switch
+                    If (value.ToString = ("0")) Then s = ("off") Else s = ("on")
                     frmMain.dgData.Item(1, n).Value = s
                 End If
                 If n = 27 Then
-                    i = heli.governer_active
-                    If (i.ToString = ("0")) Then s = ("no") Else s = ("yes")
+                    value = heli.governer_active
+                    If (value.ToString = ("0")) Then s = ("no") Else s = ("yes")
                     frmMain.dgData.Item(1, n).Value = s
                 End If
                 If n = 28 Then
-                    i = heli.lateral_trim_pct * 100
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.lateral_trim_pct * 100
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 29 Then
-                    i = heli.rotation_angle_main
-                    If (frmMain.cboHeliangles.Text = ("degrees")) Then i = Rad_to_Deg(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.rotation_angle_main
+                    If (frmMain.cboHeliangles.Text = ("degrees")) Then value = Rad_to_Deg(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 30 Then
-                    i = heli.rotation_angle_tail
-                    If (frmMain.cboHeliangles.Text = ("degrees")) Then i = Rad_to_Deg(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.rotation_angle_tail
+                    If (frmMain.cboHeliangles.Text = ("degrees")) Then value = Rad_to_Deg(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
 
                 End If
                 If n = 31 Then
-                    i = heli.rotor_rpm_pct_main
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.rotor_rpm_pct_main
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 32 Then
-                    i = heli.rotor_rpm_pct_tail
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    value = heli.rotor_rpm_pct_tail
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
                 If n = 33 Then
-                    i = heli.rotor_temperature
+                    value = heli.rotor_temperature
                     ' The text comparisons are exact and case-sensitive, so the combo entries must
                     ' read "Celcius" and "Fahrenheit" as spelled here. Any other choice shows the
                     ' rotor temperature as received.
-                    If (frmMain.cboHeliTemp.Text = ("Celcius")) Then i = R_to_C(i)
-                    If (frmMain.cboHeliTemp.Text = ("Fahrenheit")) Then i = R_to_F(i)
-                    frmMain.dgData.Item(1, n).Value = i.ToString("##0.00")
+                    If (frmMain.cboHeliTemp.Text = ("Celcius")) Then value = R_to_C(value)
+                    If (frmMain.cboHeliTemp.Text = ("Fahrenheit")) Then value = R_to_F(value)
+                    frmMain.dgData.Item(1, n).Value = value.ToString("##0.00")
                 End If
             Next n
         Else

@@ -185,8 +185,8 @@ Partial Module mdReadData
         ' APU
 
         Dim i As Integer = 0
-        Dim j As Double = 0.0#
-        Dim k As String = Nothing
+        Dim value As Double = 0.0#
+        Dim s As String = Nothing
 
         frmMain.dgData.ColumnHeadersVisible = True
 
@@ -256,53 +256,53 @@ Partial Module mdReadData
 
         For i = 0 To nAPUItems - 1
             If i = 0 Then
-                j = apu.apuGenActive
+                value = apu.apuGenActive
                 ' Any nonzero reading counts as yes, including fractions and negative values. The
                 ' same holds for the switch and fire rows.
-                If j = 0.0# Then
-                    k = "no"
+                If value = 0.0# Then
+                    s = "no"
                 Else
-                    k = "yes"
+                    s = "yes"
                 End If
-                frmMain.dgData.Item(1, i).Value = k
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 1 Then
-                j = apu.apuGenSwitch
-                If j = 0.0# Then
-                    k = "off"
+                value = apu.apuGenSwitch
+                If value = 0.0# Then
+                    s = "off"
                 Else
-                    k = "on"
+                    s = "on"
                 End If
-                frmMain.dgData.Item(1, i).Value = k
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
 
             If i = 2 Then
-                j = apu.apuOnFire
-                If j = 0.0# Then
-                    k = "false"
+                value = apu.apuOnFire
+                If value = 0.0# Then
+                    s = "false"
                 Else
-                    k = "true"
+                    s = "true"
                 End If
-                frmMain.dgData.Item(1, i).Value = k
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 3 Then
-                j = apu.apuRPMPct
+                value = apu.apuRPMPct
                 ' Format "##0.00" always gives two decimals and at least one integer digit. For
                 ' example, 5 shows "5.00", 0.456 shows "0.46", and 1234.5 shows "1234.50".
-                frmMain.dgData.Item(1, i).Value = j.ToString("##0.00")
+                frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
             End If
 
             If i = 4 Then
-                j = apu.apuStarterPct
-                frmMain.dgData.Item(1, i).Value = j.ToString("##0.00")
+                value = apu.apuStarterPct
+                frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
             End If
 
             If i = 5 Then
-                j = apu.apuVolts
-                frmMain.dgData.Item(1, i).Value = j.ToString("##0.00")
+                value = apu.apuVolts
+                frmMain.dgData.Item(1, i).Value = value.ToString("##0.00")
             End If
         Next
 
@@ -312,8 +312,8 @@ Partial Module mdReadData
 
     Public Sub readSimState(ByVal sim_state As mdStruct.Sim_State_Data)
         Dim i As Integer = 0
-        Dim j As Double = 0
-        Dim k As String = Nothing
+        Dim value As Double = 0
+        Dim s As String = Nothing
 
         frmMain.dgData.ColumnHeadersVisible = True
 
@@ -369,46 +369,46 @@ Partial Module mdReadData
         ' previous values until readScenarioState runs.
         For i = 0 To 3
             If i = 0 Then
-                j = sim_state.alt_freeze
+                value = sim_state.alt_freeze
                 ' Compares the text form of the value, so only a double that prints as exactly "0"
                 ' counts as false. For example, 0.0 prints "0" and reads false, while 1E-20 prints
                 ' "1E-20" and reads true.
-                If j.ToString = "0" Then
-                    k = "false"
+                If value.ToString = "0" Then
+                    s = "false"
                 Else
-                    k = "true"
+                    s = "true"
                 End If
-                frmMain.dgData.Item(1, i).Value = k
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 1 Then
-                j = sim_state.att_freeze
-                If j.ToString = "0" Then
-                    k = "false"
+                value = sim_state.att_freeze
+                If value.ToString = "0" Then
+                    s = "false"
                 Else
-                    k = "true"
+                    s = "true"
                 End If
-                frmMain.dgData.Item(1, i).Value = k
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 2 Then
-                j = sim_state.latlon_freeze
-                If j.ToString = "0" Then
-                    k = "false"
+                value = sim_state.latlon_freeze
+                If value.ToString = "0" Then
+                    s = "false"
                 Else
-                    k = "true"
+                    s = "true"
                 End If
-                frmMain.dgData.Item(1, i).Value = k
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 3 Then
-                j = sim_state.pos_freeze
-                If j.ToString = "0" Then
-                    k = "false"
+                value = sim_state.pos_freeze
+                If value.ToString = "0" Then
+                    s = "false"
                 Else
-                    k = "true"
+                    s = "true"
                 End If
-                frmMain.dgData.Item(1, i).Value = k
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
         Next
@@ -419,7 +419,7 @@ Partial Module mdReadData
 
     Public Sub readScenarioState()
         Dim i As Integer = 0
-        Dim j As String = Nothing
+        Dim s As String = Nothing
 
         ' Writes rows 4 to 8 of dgData without checking pageLoad, so it relies on readSimState
         ' having already built the nine state rows. Rows 0 to 3 belong to readSimState and are
@@ -429,29 +429,29 @@ Partial Module mdReadData
                 ' Each flag is false or off only when exactly 0.0. Any other value, including a
                 ' fraction, reads as true or on.
                 If scenariodata.simpaused = 0.0# Then
-                    j = "false"
+                    s = "false"
                 Else
-                    j = "true"
+                    s = "true"
                 End If
-                frmMain.dgData.Item(1, i).Value = j.ToString
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 5 Then
                 If scenariodata.scenario = 0.0# Then
-                    j = "false"
+                    s = "false"
                 Else
-                    j = "true"
+                    s = "true"
                 End If
-                frmMain.dgData.Item(1, i).Value = j.ToString
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 6 Then
                 If scenariodata.sound = 0.0# Then
-                    j = "off"
+                    s = "off"
                 Else
-                    j = "on"
+                    s = "on"
                 End If
-                frmMain.dgData.Item(1, i).Value = j.ToString
+                frmMain.dgData.Item(1, i).Value = s
             End If
 
             If i = 7 Then
@@ -461,11 +461,11 @@ Partial Module mdReadData
                     ' Start and stop read inversely to the other flags: a zero simstart shows
                     ' "true" and any nonzero value shows "false".
                     If scenariodata.simstart = 0.0# Then
-                        j = "true"
+                        s = "true"
                     Else
-                        j = "false"
+                        s = "false"
                     End If
-                    frmMain.dgData.Item(1, i).Value = j.ToString
+                    frmMain.dgData.Item(1, i).Value = s
                 Else
                     frmMain.dgData.Item(1, i).Value = "no data"
                 End If
@@ -476,11 +476,11 @@ Partial Module mdReadData
                     ' Same inverted reading as the start row: a zero simstop shows "true" and a
                     ' nonzero one shows "false".
                     If scenariodata.simstop = 0.0# Then
-                        j = "true"
+                        s = "true"
                     Else
-                        j = "false"
+                        s = "false"
                     End If
-                    frmMain.dgData.Item(1, i).Value = j.ToString
+                    frmMain.dgData.Item(1, i).Value = s
                 Else
                     frmMain.dgData.Item(1, i).Value = "no data"
                 End If
