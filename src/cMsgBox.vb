@@ -59,12 +59,12 @@ Public Class cMsgBox
         ' Flags are compared as ranges and stripped largest first, so each group leaves only
         ' smaller flags behind. For example, 564 gives default 3, then 52 gives the warning image
         ' (index 2), leaving 4 for Yes and No.
-        If iButtons >= 512 Then                         ' Default button
+        If iButtons >= vbDefaultButton3 Then                         ' Default button
             iDefault = 3
-            iButtons = iButtons - 512
-        ElseIf iButtons >= 256 Then
+            iButtons = iButtons - vbDefaultButton3
+        ElseIf iButtons >= vbDefaultButton2 Then
             iDefault = 2
-            iButtons = iButtons - 256
+            iButtons = iButtons - vbDefaultButton2
         Else
             iDefault = 1
         End If
@@ -74,18 +74,18 @@ Public Class cMsgBox
         If iButtons >= cMsgBox.vbTick Then               ' Icon type
             iIcon = 4
             iButtons = iButtons - cMsgBox.vbTick
-        ElseIf iButtons >= 64 Then
+        ElseIf iButtons >= vbInformation Then
             iIcon = 3
-            iButtons = iButtons - 64
-        ElseIf iButtons >= 48 Then
+            iButtons = iButtons - vbInformation
+        ElseIf iButtons >= vbExclamation Then
             iIcon = 2
-            iButtons = iButtons - 48
-        ElseIf iButtons >= 32 Then
+            iButtons = iButtons - vbExclamation
+        ElseIf iButtons >= vbQuestion Then
             iIcon = 1
-            iButtons = iButtons - 32
-        ElseIf iButtons >= 16 Then
+            iButtons = iButtons - vbQuestion
+        ElseIf iButtons >= vbCritical Then
             iIcon = 0
-            iButtons = iButtons - 16
+            iButtons = iButtons - vbCritical
         End If
 
         lblMsg.Location = New Point(72, 16)             ' Dynamic label and window size
@@ -136,7 +136,7 @@ Public Class cMsgBox
 
         ' Button positions are taken from the final form size, so the sizing above must run first.
         ' Buttons sit 83 px apart, measured from the right edge.
-        If iButtons = 2 Or iButtons = 3 Then             ' Add Buttons
+        If iButtons = vbAbortRetryIgnore Or iButtons = vbYesNoCancel Then             ' Add Buttons
             fOriginal = cmdButton1.Font
             cmdButton1.Font = New Font(fOriginal.Name, 9, FontStyle.Regular)
             cmdButton1.Location = New Point(Me.Width - 261, Me.Height - 68)
@@ -144,17 +144,17 @@ Public Class cMsgBox
             If Not button1text Is Nothing Then
                 cmdButton1.Text = button1text
             Else
-                If iButtons = 2 Then
+                If iButtons = vbAbortRetryIgnore Then
                     cmdButton1.Text = "Abort"
                 End If
-                If iButtons = 3 Then
+                If iButtons = vbYesNoCancel Then
                     cmdButton1.Text = "Yes"
                 End If
             End If
             cmdButton1.FlatStyle = FlatStyle.System
         End If
 
-        If iButtons <> 0 Then
+        If iButtons <> vbOKOnly Then
             fOriginal = cmdButton2.Font
             cmdButton2.Font = New Font(fOriginal.Name, 9, FontStyle.Regular)
             cmdButton2.Location = New Point(Me.Width - 178, Me.Height - 68)
@@ -162,13 +162,13 @@ Public Class cMsgBox
             If Not button2text Is Nothing Then
                 cmdButton2.Text = button2text
             Else
-                If iButtons = 1 Then
+                If iButtons = vbOKCancel Then
                     cmdButton2.Text = "OK"
-                ElseIf iButtons = 2 Or iButtons = 5 Then
+                ElseIf iButtons = vbAbortRetryIgnore Or iButtons = vbRetryCancel Then
                     cmdButton2.Text = "Retry"
-                ElseIf iButtons = 3 Then
+                ElseIf iButtons = vbYesNoCancel Then
                     cmdButton2.Text = "No"
-                ElseIf iButtons = 4 Then
+                ElseIf iButtons = vbYesNo Then
                     cmdButton2.Text = "Yes"
                 End If
             End If
@@ -183,13 +183,13 @@ Public Class cMsgBox
         If Not button3text Is Nothing Then
             cmdButton3.Text = button3text
         Else
-            If iButtons = 0 Then
+            If iButtons = vbOKOnly Then
                 cmdButton3.Text = "OK"
-            ElseIf iButtons = 1 Or iButtons = 3 Or iButtons = 5 Then
+            ElseIf iButtons = vbOKCancel Or iButtons = vbYesNoCancel Or iButtons = vbRetryCancel Then
                 cmdButton3.Text = "Cancel"
-            ElseIf iButtons = 2 Then
+            ElseIf iButtons = vbAbortRetryIgnore Then
                 cmdButton3.Text = "Ignore"
-            ElseIf iButtons = 4 Then
+            ElseIf iButtons = vbYesNo Then
                 cmdButton3.Text = "No"
             End If
         End If
@@ -208,10 +208,10 @@ Public Class cMsgBox
 
         ' Button 2 is shown for every layout except OK only. Button 1 is shown only for
         ' Abort/Retry/Ignore and Yes/No/Cancel.
-        If iButtons <> 0 Then
+        If iButtons <> vbOKOnly Then
             Me.Controls.Add(cmdButton2)
         End If
-        If iButtons = 2 Or iButtons = 3 Then
+        If iButtons = vbAbortRetryIgnore Or iButtons = vbYesNoCancel Then
             Me.Controls.Add(cmdButton1)
         End If
         Me.Controls.Add(picIcons)
