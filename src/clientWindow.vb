@@ -46,22 +46,22 @@ Class clientWindow
         Dim rcWindow As winRECT
         Dim rcMap As winRECT
         Dim pID As Integer = 0
-        Dim w As Long = 0
-        ' The loop keeps the last process with this name. With no match, pID and w stay 0.
+        Dim hWnd As Long = 0
+        ' The loop keeps the last process with this name. With no match, pID and hWnd stay 0.
         For Each proc As Process In Process.GetProcessesByName(name)
             pID = proc.Id
-            w = proc.MainWindowHandle
+            hWnd = proc.MainWindowHandle
         Next
         ' HandleRef keeps the Process object alive until GetClientRect returns.
-        Dim myHand As New HandleRef(Process.GetProcessById(pID), Process.GetProcessById(pID).MainWindowHandle)
+        Dim clientHandle As New HandleRef(Process.GetProcessById(pID), Process.GetProcessById(pID).MainWindowHandle)
         ' With no main window, nothing is stored and the fields keep their earlier values.
-        If w <> 0 Then
-            GetClientRect(myHand, rcClient)
-            GetWindowRect(w, rcWindow)
+        If hWnd <> 0 Then
+            GetClientRect(clientHandle, rcClient)
+            GetWindowRect(hWnd, rcWindow)
             ' A point count of 2 makes MapWindowPoints treat the rectangle as its top-left and
             ' bottom-right corners: the client rectangle, mapped to the screen (the desktop, 0).
             rcMap = rcClient
-            MapWindowPoints(w, IntPtr.Zero, rcMap, 2)
+            MapWindowPoints(hWnd, IntPtr.Zero, rcMap, 2)
 
             clientSize.Top = rcClient.Top
             clientSize.Left = rcClient.Left
@@ -94,6 +94,6 @@ Class clientWindow
     Private Shared ReadOnly HWND_BOTTOM As New IntPtr(1)
     Private Shared ReadOnly HWND_NOTOPMOST As New IntPtr(-2)
     Private Shared ReadOnly HWND_TOP As New IntPtr(0)
-    Private Shared ReadOnly HWND_TOPPMOST As New IntPtr(-1)
+    Private Shared ReadOnly HWND_TOPMOST As New IntPtr(-1)
 
 End Class
