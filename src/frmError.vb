@@ -21,21 +21,21 @@ Public Class frmError
         lngLen = Len(errorMsg)
 
         For x = 0 To arrExceptions.Count - 1
-            strMsg = Strings.Left(arrExceptions(x).ToString, lngLen)
+            strMsg = Strings.Left(arrExceptions(x), lngLen)
 
             If strMsg = errorMsg Then
                 ' The message follows the code and one separator character, so a 10-character
                 ' entry for code 12 shows its last 7 characters.
-                lblMsg.Text = Strings.Right(arrExceptions(x).ToString, Len(arrExceptions(x).ToString) - (lngLen + 1))
+                lblMsg.Text = Strings.Right(arrExceptions(x), Len(arrExceptions(x)) - (lngLen + 1))
                 Exit For
             End If
         Next
 
         ' The entry after the match holds the extra details when it begins with the same code. No
         ' match, or a match on the last entry, leaves no such entry.
-        strMsg = If(x + 1 < arrExceptions.Count, arrExceptions(x + 1).ToString, "")
+        strMsg = If(x + 1 < arrExceptions.Count, arrExceptions(x + 1), "")
 
-        If Strings.Left(strMsg, lngLen) & "a" = errorMsg & "a" Then
+        If Strings.Left(strMsg, lngLen) = errorMsg Then
             If Len(errorMsg) = 1 Then
                 errorInfo = Strings.Right(strMsg, Len(strMsg) - (lngLen + 2))
             End If
