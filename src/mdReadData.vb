@@ -109,14 +109,14 @@ Partial Module mdReadData
                 ' Row 0 must still exist after Clear to act as a template for the cell layout, or
                 ' this line throws.
                 dataRow = CType(.dgTraffic.Rows(0).Clone, DataGridViewRow)
-                dataRow.Cells(0).Value = traffic(index + 1).ToString   ' Name
-                dataRow.Cells(1).Value = traffic(index + 0).ToString  ' ID Num
-                dataRow.Cells(2).Value = traffic(index + 4).ToString  ' Model ID
-                dataRow.Cells(3).Value = traffic(index + 3).ToString  ' Category
-                dataRow.Cells(4).Value = traffic(index + 5).ToString   ' Airline ID
-                dataRow.Cells(5).Value = traffic(index + 2).ToString  ' Flight ID 
+                dataRow.Cells(0).Value = traffic(index + 1)   ' Name
+                dataRow.Cells(1).Value = traffic(index + 0)  ' ID Num
+                dataRow.Cells(2).Value = traffic(index + 4)  ' Model ID
+                dataRow.Cells(3).Value = traffic(index + 3)  ' Category
+                dataRow.Cells(4).Value = traffic(index + 5)   ' Airline ID
+                dataRow.Cells(5).Value = traffic(index + 2)  ' Flight ID 
 
-                dataStr = traffic(index + 10).ToString  ' Speed
+                dataStr = traffic(index + 10)  ' Speed
                 ' Any speed starting with "0", such as "0.4", is shown as 0.
                 If Left(dataStr, 1) = "0" Then
                     dataRow.Cells(6).Value = "0"
@@ -131,7 +131,7 @@ Partial Module mdReadData
                     dataRow.Cells(6).Value = dataStr
                 End If
 
-                dataStr = traffic(index + 7).ToString   ' Latitude
+                dataStr = traffic(index + 7)   ' Latitude
                 If LCase(.cboTrfLatLon.Text) = "deg-min" Then
                     ' The hemisphere used for the conversion comes from hemi_lat, and hemi_lon for
                     ' longitude.
@@ -139,13 +139,13 @@ Partial Module mdReadData
                 End If
                 dataRow.Cells(7).Value = dataStr
 
-                dataStr = traffic(index + 8).ToString   ' Longitude
+                dataStr = traffic(index + 8)   ' Longitude
                 If LCase(.cboTrfLatLon.Text) = "deg-min" Then
                     dataStr = CStr(convLatLonDecToNative(CDbl(dataStr), hemi_lon))
                 End If
                 dataRow.Cells(8).Value = dataStr
 
-                dataStr = traffic(index + 9).ToString   ' Altitude
+                dataStr = traffic(index + 9)   ' Altitude
                 If LCase(.cboTrfAlt.Text) = "metres" Then
                     dataStr = CStr(FT_to_MTR(CDbl(dataStr)))
                     dotPos = InStr(dataStr, ".")
@@ -159,7 +159,7 @@ Partial Module mdReadData
                 End If
                 dataRow.Cells(9).Value = dataStr
 
-                dataStr = traffic(index + 6).ToString   ' Heading (always display in whole numbers)
+                dataStr = traffic(index + 6)   ' Heading (always display in whole numbers)
                 dotPos = InStr(dataStr, ".")
                 ' Heading is cut off, not rounded, so 359.9 shows as 359.
                 If dotPos <> 0 Then dataStr = Left(dataStr, dotPos - 1)
