@@ -236,7 +236,7 @@ Partial Module mdReadData
 					Else
 						valueString = "true"
 					End If
-					frmMain.dgData(1, i).Value = valueString.ToString
+					frmMain.dgData(1, i).Value = valueString
 				End If
 				If i = 13 Then
 					value = surfaces.flaps_damage_spd
@@ -245,7 +245,7 @@ Partial Module mdReadData
 					Else
 						valueString = "true"
 					End If
-					frmMain.dgData(1, i).Value = valueString.ToString
+					frmMain.dgData(1, i).Value = valueString
 				End If
 				If i = 14 Then
 					value = surfaces.flaps_handle_index
@@ -290,7 +290,7 @@ Partial Module mdReadData
 					Else
 						valueString = "true"
 					End If
-					frmMain.dgData(1, i).Value = valueString.ToString
+					frmMain.dgData(1, i).Value = valueString
 				End If
 				If i = 22 Then
 					value = surfaces.folding_wing_handle
@@ -299,7 +299,7 @@ Partial Module mdReadData
 					Else
 						valueString = "true"
 					End If
-					frmMain.dgData(1, i).Value = valueString.ToString
+					frmMain.dgData(1, i).Value = valueString
 				End If
 				If i = 23 Then
 					value = surfaces.rudder_angle
@@ -352,7 +352,7 @@ Partial Module mdReadData
 					Else
 						valueString = "true"
 					End If
-					frmMain.dgData(1, i).Value = valueString.ToString
+					frmMain.dgData(1, i).Value = valueString
 				End If
 				If i = 32 Then
 					' Spoiler positions are shown as received and are never converted, whatever

@@ -138,7 +138,7 @@ Partial Module mdReadData
                         tmp = env.ambient_precip
                         If tmp = 2 Then
                             strTmp = "none"
-                            .Item(1, x).Value = strTmp.ToString
+                            .Item(1, x).Value = strTmp
                         Else
                             tmp = env.ambient_precip_rate
                             .Item(1, x).Value = precip_rate(tmp).ToString
