@@ -5,8 +5,6 @@ Imports LockheedMartin.Prepar3D.SimConnect
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private Sub udRadius_ValueChanged(sender As Object, e As EventArgs) Handles udRadius.ValueChanged
 
         ' The unit is matched as exact text, so any other text leaves the radius uncapped. 200 km
@@ -46,19 +44,19 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub rb1sec_CheckedChanged(sender As Object, e As EventArgs) Handles rbSlowUpdate.CheckedChanged
+    Private Sub rbSlowUpdate_CheckedChanged(sender As Object, e As EventArgs) Handles rbSlowUpdate.CheckedChanged
         If clbTraffic.Visible Then clbTraffic.Visible = False
         ' Slow is 1, medium 2 and fast 3, and the connection check maps these back to the same
         ' buttons. CheckedChanged also fires when a button loses its check, so this runs then too.
         currentTimer = 1
     End Sub
 
-    Private Sub rb5sec_CheckedChanged(sender As Object, e As EventArgs) Handles rbMedUpdate.CheckedChanged
+    Private Sub rbMedUpdate_CheckedChanged(sender As Object, e As EventArgs) Handles rbMedUpdate.CheckedChanged
         If clbTraffic.Visible Then clbTraffic.Visible = False
         currentTimer = 2
     End Sub
 
-    Private Sub rb10sec_CheckedChanged(sender As Object, e As EventArgs) Handles rbFastUpdate.CheckedChanged
+    Private Sub rbFastUpdate_CheckedChanged(sender As Object, e As EventArgs) Handles rbFastUpdate.CheckedChanged
         If clbTraffic.Visible Then clbTraffic.Visible = False
         currentTimer = 3
     End Sub
